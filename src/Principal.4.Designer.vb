@@ -1,0 +1,61 @@
+Partial Class Principal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents LimiteVelocidadSM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KbsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KBsToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KBsToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KBsToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SinLimiteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents KBsToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KBsToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KBsToolStripMenuItem6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KBsToolStripMenuItem7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KBsToolStripMenuItem8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KBsToolStripMenuItem9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KBsToolStripMenuItem10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KBsToolStripMenuItem11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KBsToolStripMenuItem12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KBsToolStripMenuItem13 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KBsToolStripMenuItem14 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ManualSM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GuBS As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents LimiteVelocidadTSM3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SLTSM3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents L10TSM3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents L20TSM3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents L30TSM3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents L40TSM3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents L50TSM3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents L60TSM3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents L70TSM3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents L80TSM3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents L90TSM3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents L100TSM3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents L120TSM3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents L140TSM3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents L160TSM3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents L180TSM3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents L200TSM3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MTSM3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CopiComTSM2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AbrirNTSM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CapsManualesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CapManualSM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CapGManualSM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CapNManualSM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CapHManualSM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents IdiomaSM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EspañolSM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InglesSM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CapESManualSM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HostBS As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents Sepa1BS As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents CatalanSM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GallegoSM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PortuguesBRSM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TutorialesSM As System.Windows.Forms.ToolStripMenuItem
+
+End Class
