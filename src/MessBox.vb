@@ -18,4 +18,9 @@ Public Class MessBox
         ' Widens the form for labels over 397 pixels, plus a 5-pixel margin.
         If TextoM.Width > 397 Then Me.Width = TextoM.Width + TextoM.Location.X + 5
     End Sub
+
+    Public Sub Mostrar(ByVal enlace As String)
+        Añadir.EnlaceRepetido = enlace
+        Me.ShowDialog()
+    End Sub
 End Class

@@ -686,7 +686,7 @@ Module Modulo
         ' Host, status, queue and 3D are on by default; speed and total speed are off unless
         ' stored as "True".
         CIhost = Ini.LeeIni("Opciones", "CIhost", "").ToString <> "False"
-        CIestado = Ini.LeeIni("Opciones", "CIestado ", "").ToString <> "False"
+        CIestado = Ini.LeeIni("Opciones", "CIestado", "").ToString <> "False"
         CIvelocidad = Ini.LeeIni("Opciones", "CIvelocidad", "").ToString = "True"
         CIvtotal = Ini.LeeIni("Opciones", "CIvtotal", "").ToString = "True"
         CIcola = Ini.LeeIni("Opciones", "CIcola", "").ToString <> "False"
@@ -789,7 +789,7 @@ Module Modulo
         Dim tipoval As String
         ' With no stored choice, the user is asked: OK selects folder view and Cancel selects the
         ' classic view. The answer stays in memory until Guardar_opciones writes it.
-        tipoval = Ini.LeeIni("Opciones", "VistaCarpetas ", "").ToString
+        tipoval = Ini.LeeIni("Opciones", "VistaCarpetas", "").ToString
         If tipoval = "" Then
             If MessageBox.Show(DameCadena("PreguntaTipoVista"), DameCadena("TipoVista"), MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.OK Then
                 tipoval = "True"

@@ -198,7 +198,7 @@ Partial Public Class Opciones
         Label43.Enabled = CheckBox7.Checked
     End Sub
 
-    Private Sub CheckBox16_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox16_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox16.CheckedChanged
         Label2.Enabled = Not CheckBox16.Checked
         Label6.Enabled = Not CheckBox16.Checked
         TextBox2.Enabled = Not CheckBox16.Checked
@@ -366,7 +366,7 @@ Partial Public Class Opciones
         ' nothing.
         If drmm.Count > MaxDescParal And MaxDescParal > 0 Then
             Dim ind As Integer = drmm.Count - MaxDescParal
-            Dim lista As List(Of Integer) = LEnlaces.EnlacesNOPorEstado(ClaseC.Esperando_Descargar, ClaseC.Reconectando, ClaseC.Descargando, ClaseC.Conectando_Servidor, ClaseC.Esperando_Reintento)
+            Dim lista As List(Of Integer) = LEnlaces.EnlacesNOPorEstado(New ClaseC() {ClaseC.Esperando_Descargar, ClaseC.Reconectando, ClaseC.Descargando, ClaseC.Conectando_Servidor, ClaseC.Esperando_Reintento})
             For Each cual As Integer In lista
                 drmm(dame_num_drmm(cual)).PausarDescarga()
                 ' Stops once the surplus is reached. If lista is shorter, fewer downloads are
@@ -471,6 +471,34 @@ Partial Public Class Opciones
         For i As Integer = 0 To TPhora.Count - 1
             ListBox2.Items.Add(TPhora(i).ToString & " -- " & TareaPorValor(TPtarea(i)))
         Next
+    End Sub
+
+    ' Per-host boxes built in Load: ignore flags in Panel2 and parallel limits in Panel3.
+    Private listaCB As New List(Of CheckBox)
+    Private listaTB As New List(Of TextBox)
+    Private antmax As New List(Of Integer)
+    ' Global parallel limit when the form was loaded, compared on Accept.
+    Private antmaxdespparal As Integer
+
+    ''' <summary>
+    ''' Shows in PreviaLA how the info box will look: one sample line per checked item, the two
+    ''' chosen colours and the 3D or flat border.
+    ''' </summary>
+    Private Sub actualizar_previa_cuadroinfo()
+        Dim lineas As New List(Of String)
+        If CheckBox35.Checked Then lineas.Add("Servidor: rapid")
+        If CheckBox36.Checked Then lineas.Add("Estado: Descargando")
+        If CheckBox37.Checked Then lineas.Add("Velocidad: 85 KB/s")
+        If CheckBox38.Checked Then lineas.Add("Velocidad total: 170 KB/s")
+        If CheckBox39.Checked Then lineas.Add("En cola: 3")
+        PreviaLA.Text = String.Join(vbCrLf, lineas.ToArray)
+        PreviaLA.BackColor = PictureBox2.BackColor
+        PreviaLA.ForeColor = PictureBox3.BackColor
+        If CheckBox40.Checked Then
+            PreviaLA.BorderStyle = BorderStyle.Fixed3D
+        Else
+            PreviaLA.BorderStyle = BorderStyle.FixedSingle
+        End If
     End Sub
 
 End Class

@@ -382,6 +382,18 @@ Partial Public Class Principal
         actualizar_interface()
     End Sub
 
+    Private Sub ListaVEnlaces_VirtualItemsSelectionRangeChanged()
+        actualizar_interface()
+    End Sub
+
+    Private Sub ListaVHistorial_SelectedIndexChanged()
+        actualizar_interface()
+    End Sub
+
+    Private Sub ListaVHistorial_VirtualItemsSelectionRangeChanged()
+        actualizar_interface()
+    End Sub
+
     Private Sub ExtraerLV_SelectedIndexChanged()
         actualizar_interface()
     End Sub

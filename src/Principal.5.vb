@@ -296,7 +296,7 @@ Partial Public Class Principal
         Añadir.ShowDialog()
     End Sub
 
-    Private Sub iniciar_añadidos()
+    Friend Sub iniciar_añadidos()
         ' Only links added by the last import start, and only when the auto-start option for added
         ' links is on.
         If IniciarAñ = True And LEnlaces.UltimosId.Count > 0 Then
@@ -396,6 +396,21 @@ Partial Public Class Principal
         Next
     End Sub
 
+    ''' <summary>
+    ''' Hands link id to the newest drmm entry and starts its download thread.
+    ''' </summary>
+    Private Sub iniciar_clase(ByVal id As Integer)
+        Dim clase As DGeneral = drmm(drmm.Count - 1)
+        clase.id = id
+        clase.link = LEnlaces("enlace", id, False)
+        clase.PathDescarga = LEnlaces.DestinoPorID(id)
+        If Not clase.PathDescarga.EndsWith("\") Then clase.PathDescarga &= "\"
+        clase.Forzado = LEnlaces("forzado", id, False) = "True"
+        clase.esteThread = New Threading.Thread(AddressOf clase.Descargar)
+        clase.esteThread.IsBackground = True
+        clase.esteThread.Start()
+    End Sub
+
     Private Sub parar(ByVal Ids As List(Of Integer))
         Dim indices_ejecucion As New List(Of Integer)
         Dim i, n As Integer
@@ -458,7 +473,7 @@ Partial Public Class Principal
                     Dim idsPaq() As Integer
                     For j = 0 To ListaVEnlaces.SelectedIndices.Count - 1
                         idsPaq = LEnlaces.NumPaqEnl(ListaVEnlaces.SelectedIndices(j))
-                        If LEnlaces.get_EsCarpeta(ListaVEnlaces.SelectedIndices(j)) = True Then
+                        If LEnlaces.EsCarpeta(ListaVEnlaces.SelectedIndices(j)) = True Then
                             For i = 0 To LEnlaces.CountEnlacesPaquete(idsPaq(0)) - 1
                                 texto += LEnlaces("enlace", idsPaq(0), i, False) & vbCrLf
                             Next i
@@ -467,15 +482,15 @@ Partial Public Class Principal
                             ' Link rows of the folder copied just before are skipped so its links
                             ' are not copied twice. Only the most recent folder is remembered.
                             If idsPaq(0) <> indexPaquete Then
-                                texto += LEnlaces.get_DatosOrd("enlace", ListaVEnlaces.SelectedIndices(j)) & vbCrLf
+                                texto += LEnlaces.DatosOrd("enlace", ListaVEnlaces.SelectedIndices(j)) & vbCrLf
                             End If
                         End If
                     Next
                 Else
                     Dim i As Integer
-                    texto = LEnlaces.get_ComentarioOrd(ListaVEnlaces.SelectedIndices(0))
+                    texto = LEnlaces.ComentarioOrd(ListaVEnlaces.SelectedIndices(0))
                     For i = 1 To ListaVEnlaces.SelectedIndices.Count - 1
-                        texto += vbCrLf & LEnlaces.get_ComentarioOrd(ListaVEnlaces.SelectedIndices(i))
+                        texto += vbCrLf & LEnlaces.ComentarioOrd(ListaVEnlaces.SelectedIndices(i))
                     Next
                 End If
                 My.Computer.Clipboard.SetText(texto)
@@ -487,22 +502,22 @@ Partial Public Class Principal
 
                     For j = 0 To ListaVHistorial.SelectedIndices.Count - 1
                         idsPaq = LHistorial.NumPaqEnl(ListaVHistorial.SelectedIndices(j))
-                        If LHistorial.get_EsCarpeta(ListaVHistorial.SelectedIndices(j)) = True Then
+                        If LHistorial.EsCarpeta(ListaVHistorial.SelectedIndices(j)) = True Then
                             For i = 0 To LHistorial.CountEnlacesPaquete(idsPaq(0)) - 1
                                 texto += LHistorial("enlace", idsPaq(0), i, False) & vbCrLf
                             Next i
                             indexPaquete = idsPaq(0)
                         Else
                             If idsPaq(0) <> indexPaquete Then
-                                texto += LHistorial.get_DatosOrd("enlace", ListaVHistorial.SelectedIndices(j)) & vbCrLf
+                                texto += LHistorial.DatosOrd("enlace", ListaVHistorial.SelectedIndices(j)) & vbCrLf
                             End If
                         End If
                     Next
                 Else
                     Dim i As Integer
-                    texto = LHistorial.get_ComentarioOrd(ListaVHistorial.SelectedIndices(0))
+                    texto = LHistorial.ComentarioOrd(ListaVHistorial.SelectedIndices(0))
                     For i = 1 To ListaVHistorial.SelectedIndices.Count - 1
-                        texto += vbCrLf & LHistorial.get_ComentarioOrd(ListaVHistorial.SelectedIndices(i))
+                        texto += vbCrLf & LHistorial.ComentarioOrd(ListaVHistorial.SelectedIndices(i))
                     Next
                 End If
                 ' Clipboard.SetText rejects an empty string. Here the exception is swallowed and
@@ -536,9 +551,9 @@ Partial Public Class Principal
                         Continue For
                     End If
                     ido = ListaVEnlaces.SelectedIndices(i)
-                    If LEnlaces.get_EsCarpeta(ido) = False Then
-                        estadoLink = CInt(LEnlaces.get_DatosOrd("estado", ido))
-                        id = LEnlaces.VerPorId(CInt(LEnlaces.get_DatosOrd("id", ido)))
+                    If LEnlaces.EsCarpeta(ido) = False Then
+                        estadoLink = CInt(LEnlaces.DatosOrd("estado", ido))
+                        id = LEnlaces.VerPorId(CInt(LEnlaces.DatosOrd("id", ido)))
                         ' Links that are neither paused nor waiting and below En_Cola are running.
                         ' They are kept, and one warning is shown after the loop.
                         If estadoLink <> ClaseC.EnPausa AndAlso estadoLink <> ClaseC.Esperando AndAlso estadoLink < ClaseC.En_Cola Then
@@ -581,8 +596,8 @@ Partial Public Class Principal
                 ' running downloads.
                 For i = ListaVHistorial.SelectedIndices.Count - 1 To 0 Step -1
                     Dim ixs As Integer = ListaVHistorial.SelectedIndices(i)
-                    If LHistorial.get_EsCarpeta(ixs) = False Then
-                        ido = LHistorial.VerPorId(CInt(LHistorial.get_DatosOrd("id", ixs)))
+                    If LHistorial.EsCarpeta(ixs) = False Then
+                        ido = LHistorial.VerPorId(CInt(LHistorial.DatosOrd("id", ixs)))
                         LHistorial.RemoveEnlace(ido(0), ido(1), True)
                     Else
                         LHistorial.RemovePaqueteOrd(ixs, False)

@@ -383,9 +383,8 @@ Partial Public Class Principal
    Private Sub SetAllowUnsafeHeaderParsing20()
       'Get the assembly that contains the internal class
       Dim aSettingsSection As New System.Net.Configuration.SettingsSection
-      ' Reaches into an internal System.Net settings class by reflection. If the type or field is
-      ' not found, GetType or GetField returns Nothing and the next call throws; nothing here
-      ' catches it, so the exception reaches Principal_Load.
+      ' Reaches into an internal System.Net settings class by reflection. Where the field does
+      ' not exist (Mono), GetField returns Nothing and nothing is set.
       Dim aNetAssembly As Assembly = Assembly.GetAssembly(aSettingsSection.GetType())
       Dim anInstance As Object
       Dim aArgs() As Object
@@ -401,7 +400,7 @@ Partial Public Class Principal
                                                                         BindingFlags.Instance)
       ' Sets the flag on the shared internal settings instance, so it affects every web request
       ' made by the process from here on.
-      aUseUnsafeHeaderParsing.SetValue(anInstance, True)
+      If aUseUnsafeHeaderParsing IsNot Nothing Then aUseUnsafeHeaderParsing.SetValue(anInstance, True)
    End Sub
 
    Private Sub LimpiarTSM2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles LimpiarTSM2.Click

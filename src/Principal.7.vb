@@ -251,14 +251,14 @@ Partial Public Class Principal
 
             For p As Integer = 0 To LEnlaces.CountPaquetes - 1
                 For p2 As Integer = 0 To LEnlaces.CountEnlacesPaquete(p) - 1
-                    LEnlaces.item("orden", p, p2, True) = cont_orden.ToString
+                    LEnlaces.Datos("orden", p, p2, True) = cont_orden.ToString
                     cont_orden += 1
                 Next
             Next
             cont_orden = 0
             For p As Integer = 0 To LHistorial.CountPaquetes - 1
                 For p2 As Integer = 0 To LHistorial.CountEnlacesPaquete(p) - 1
-                    LHistorial.item("orden", p, p2, True) = cont_orden.ToString
+                    LHistorial.Datos("orden", p, p2, True) = cont_orden.ToString
                     cont_orden += 1
                 Next
             Next
@@ -620,7 +620,7 @@ Partial Public Class Principal
                 ' links are added only once.
                 Dim numpaq As Integer = LEnlaces.NumPaqEnl(ListaVEnlaces.SelectedIndices(p))(0)
                 For p2 As Integer = 0 To LEnlaces.CountEnlacesPaquete(numpaq) - 1
-                    ListComprobar.Add(LEnlaces.item("enlace", numpaq, p2, False))
+                    ListComprobar.Add(LEnlaces.Datos("enlace", numpaq, p2, False))
                 Next
             Else
                 Dim enlace As String = LEnlaces.datosord("enlace", ListaVEnlaces.SelectedIndices(p))

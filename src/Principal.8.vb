@@ -4,14 +4,8 @@ Partial Public Class Principal
     Inherits System.Windows.Forms.Form
 
     'delegados necesarios para hilos
-    Public Delegate Sub ilog([texto] As String)
     Public Delegate Sub camapa(id As Integer)
-    Public Delegate Sub maximi()
-    Public Delegate Sub capm(tag As String)
-    Public Delegate Sub numdes()
-    Public Delegate Sub pausini(id As Integer, pausar As Boolean)
     Public Delegate Sub final(id As Integer)
-    Public Delegate Sub repe(archivo As String, enlac As String)
 
     Sub insertar_log(texto As String)
         Try
@@ -30,7 +24,7 @@ Partial Public Class Principal
     Private Sub reducir_log()
         'reduce el cntenido del archivo log dejando las ultimas 2000 lineas
         Try
-            Dim archivo = Environment.CurrentDirectory & "\log.txt"
+            Dim archivo = Application.StartupPath & "\log.txt"
             'leer
             Dim sr As New StreamReader(archivo)
             Dim lineas As New Generic.List(Of String)

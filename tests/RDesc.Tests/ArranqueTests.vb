@@ -1,0 +1,36 @@
+Public Class ArranqueTests
+
+    ''' <summary>
+    ''' El arranque sobre una carpeta vacia carga opciones, listas y columnas; una opcion cambiada
+    ''' se graba al salir y el siguiente arranque la lee sin volver a preguntar por la vista.
+    ''' </summary>
+    <Fact>
+    Sub ArrancaSaleYRecuerdaLasOpciones()
+        For Each f As String In {"config.dat", "enlaces.dat", "enlaces.bak", "historial.dat", "extraer.dat"}
+            IO.File.Delete(IO.Path.Combine(Application.StartupPath, f))
+        Next
+        Responder(DialogResult.Cancel)
+        Dim p As Principal = RDesc.My.MyProject.Forms.Principal
+        p.Show()
+        Esperar(500)
+        Assert.Equal(1, Contestados)
+        Assert.Equal(25, ListaClasesDG.Count)
+        Assert.True(p.ListaVEnlaces.Columns.Count > 0)
+        Assert.Equal(0, LEnlaces.CountAllEnlaces)
+        OpcDescarga.LimiteVelocidad = 77
+        p.SalirSB.PerformClick()
+        Esperar(200)
+        For Each f As String In {"config.dat", "enlaces.dat", "historial.dat"}
+            Assert.True(IO.File.Exists(IO.Path.Combine(Application.StartupPath, f)), f)
+        Next
+
+        OpcDescarga.LimiteVelocidad = 0
+        p = RDesc.My.MyProject.Forms.Principal
+        p.Show()
+        Esperar(500)
+        Assert.Equal(1, Contestados)
+        Assert.Equal(77, OpcDescarga.LimiteVelocidad)
+        p.Close()
+    End Sub
+
+End Class
