@@ -24,6 +24,7 @@ Partial Class PararApagado
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.ApagarLB = New System.Windows.Forms.Label()
+        Me.SegundosLB = New System.Windows.Forms.Label()
         Me.CuentaPB = New System.Windows.Forms.ProgressBar()
         Me.CancelarBT = New System.Windows.Forms.Button()
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
@@ -35,12 +36,22 @@ Partial Class PararApagado
         Me.ApagarLB.Name = "ApagarLB"
         Me.ApagarLB.Size = New System.Drawing.Size(316, 40)
         Me.ApagarLB.TabIndex = 0
-        Me.ApagarLB.Text = "El equipo se apagará"
+        Me.ApagarLB.Text = "El equipo se va a apagar."
         Me.ApagarLB.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'SegundosLB
+        '
+        Me.SegundosLB.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold)
+        Me.SegundosLB.Location = New System.Drawing.Point(12, 52)
+        Me.SegundosLB.Name = "SegundosLB"
+        Me.SegundosLB.Size = New System.Drawing.Size(316, 24)
+        Me.SegundosLB.TabIndex = 3
+        Me.SegundosLB.Text = "30 s"
+        Me.SegundosLB.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'CuentaPB
         '
-        Me.CuentaPB.Location = New System.Drawing.Point(12, 58)
+        Me.CuentaPB.Location = New System.Drawing.Point(12, 82)
         Me.CuentaPB.Maximum = 30
         Me.CuentaPB.Name = "CuentaPB"
         Me.CuentaPB.Size = New System.Drawing.Size(316, 16)
@@ -49,7 +60,7 @@ Partial Class PararApagado
         'CancelarBT
         '
         Me.CancelarBT.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.CancelarBT.Location = New System.Drawing.Point(125, 86)
+        Me.CancelarBT.Location = New System.Drawing.Point(125, 110)
         Me.CancelarBT.Name = "CancelarBT"
         Me.CancelarBT.Size = New System.Drawing.Size(90, 23)
         Me.CancelarBT.TabIndex = 2
@@ -66,9 +77,10 @@ Partial Class PararApagado
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.CancelarBT
-        Me.ClientSize = New System.Drawing.Size(340, 121)
+        Me.ClientSize = New System.Drawing.Size(340, 145)
         Me.Controls.Add(Me.CancelarBT)
         Me.Controls.Add(Me.CuentaPB)
+        Me.Controls.Add(Me.SegundosLB)
         Me.Controls.Add(Me.ApagarLB)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
@@ -82,6 +94,7 @@ Partial Class PararApagado
 
     End Sub
     Friend WithEvents ApagarLB As System.Windows.Forms.Label
+    Friend WithEvents SegundosLB As System.Windows.Forms.Label
     Friend WithEvents CuentaPB As System.Windows.Forms.ProgressBar
     Friend WithEvents CancelarBT As System.Windows.Forms.Button
     Friend WithEvents Timer1 As System.Windows.Forms.Timer

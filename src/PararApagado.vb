@@ -10,12 +10,13 @@ Public Class PararApagado
     Private Sub PararApagado_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
         Timer1.Enabled = Me.Visible
         If Not Me.Visible Then Exit Sub
+        ApagarLB.Text = DameCadena("PararApagado_Apagar")
         segundos = Espera
         mostrar_cuenta()
     End Sub
 
     Private Sub mostrar_cuenta()
-        ApagarLB.Text = String.Format(DameCadena("PararApagado_Apagar"), segundos)
+        SegundosLB.Text = segundos & " s"
         CuentaPB.Value = segundos
     End Sub
 
