@@ -512,11 +512,8 @@ Partial Public Class Principal
 
     Private Sub ExtBW_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles ExtBW.RunWorkerCompleted
         Dim Ar As ArchiRar
-        Dim i As Integer
 
-        ' i receives the list index of the archive in use, which is used below when deleting a
-        ' single file.
-        Ar = ListExt.EnUso(i)
+        Ar = ListExt.EnUso()
 
         If Not Ar Is Nothing Then
             Ar.EnUso = False
@@ -535,12 +532,13 @@ Partial Public Class Principal
 
         If ListExt.Borrar Then
             Dim filestodelete As New List(Of String), pers As FileIO.RecycleOption
-            ' Multipart names remove every part through EliminarPartes. Otherwise only the entry
-            ' at index i is removed.
+            ' Multipart names remove every part through EliminarPartes. Otherwise only the
+            ' archive in use is removed.
             If ExpR("(.*)part[0-9]*.rar", Ar.Archivo, "$0") <> "" Then
                 filestodelete = ListExt.EliminarPartes(Ar.Archivo)
             Else
-                filestodelete.Add(ListExt.Eliminar(i))
+                filestodelete.Add(Ar.Archivo)
+                ListExt.Eliminar(Ar)
             End If
 
 
@@ -552,9 +550,10 @@ Partial Public Class Principal
 
                 For Each file As String In filestodelete
                     ' A file that cannot be deleted is skipped so the remaining parts are still
-                    ' removed.
+                    ' removed. FileIO.FileSystem is what My.Computer.FileSystem calls; under Mono
+                    ' the My overload with a RecycleOption deletes a folder instead of the file.
                     Try
-                        My.Computer.FileSystem.DeleteFile(file, FileIO.UIOption.OnlyErrorDialogs, pers)
+                        FileIO.FileSystem.DeleteFile(file, FileIO.UIOption.OnlyErrorDialogs, pers)
                     Catch ex As Exception
                     End Try
                 Next
