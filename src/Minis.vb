@@ -278,8 +278,8 @@ Public Class LExtraer
         If My.Computer.FileSystem.FileExists(Application.StartupPath & "\" & "extraer.dat") Then
             Dim rr As New IO.StreamReader(Application.StartupPath & "\" & "extraer.dat")
             ' Line breaks are removed so each block is one run of text, because "." in these
-            ' patterns does not cross lines.
-            Dim lee As String = rr.ReadToEnd.Replace(ControlChars.NewLine, "")
+            ' patterns does not cross lines. Save writes the platform's line end (LF under Mono).
+            Dim lee As String = rr.ReadToEnd.Replace(ControlChars.Cr, "").Replace(ControlChars.Lf, "")
             rr.Close()
             Dim LCanciones As List(Of String) = ExpRg("<P>(.*?)</P>", lee, True)
             For i As Integer = 0 To LCanciones.Count - 1
