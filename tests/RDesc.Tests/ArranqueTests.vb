@@ -6,14 +6,17 @@ Public Class ArranqueTests
     ''' </summary>
     <Fact>
     Sub ArrancaSaleYRecuerdaLasOpciones()
+        Dim v As Principal = RDesc.My.MyProject.Forms.Principal
+        If v.Visible Then v.Close() : Esperar(200)
         For Each f As String In {"config.dat", "enlaces.dat", "enlaces.bak", "historial.dat", "extraer.dat"}
             IO.File.Delete(IO.Path.Combine(Application.StartupPath, f))
         Next
+        Dim antes As Integer = Contestados
         Responder(DialogResult.Cancel)
         Dim p As Principal = RDesc.My.MyProject.Forms.Principal
         p.Show()
         Esperar(500)
-        Assert.Equal(1, Contestados)
+        Assert.Equal(antes + 1, Contestados)
         Assert.Equal(25, ListaClasesDG.Count)
         Assert.True(p.ListaVEnlaces.Columns.Count > 0)
         Assert.Equal(0, LEnlaces.CountAllEnlaces)
@@ -28,8 +31,9 @@ Public Class ArranqueTests
         p = RDesc.My.MyProject.Forms.Principal
         p.Show()
         Esperar(500)
-        Assert.Equal(1, Contestados)
+        Assert.Equal(antes + 1, Contestados)
         Assert.Equal(77, OpcDescarga.LimiteVelocidad)
+        OpcDescarga.LimiteVelocidad = 0
         p.Close()
     End Sub
 
