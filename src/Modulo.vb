@@ -2111,8 +2111,7 @@ Module Modulo
 
     ''' <summary>
     ''' Pauses downloads of the given host until no more than NumeroMaximo remain. For example, 5
-    ''' running with a maximum of 3 pauses 2. Every id returned for these states is expected to have
-    ''' a drmm entry.
+    ''' running with a maximum of 3 pauses 2. Ids without a drmm entry are skipped.
     ''' </summary>
     Public Sub Disminuir_Numero_Descargas_Host(ByVal tipo As String, ByVal NumeroMaximo As Integer)
         Dim NumDescargando As Integer = Cuantos_enlaces_tipo(tipo)
@@ -2128,7 +2127,8 @@ Module Modulo
             aeliminiar.Reverse()
             For Each num As Integer In aeliminiar
                 Dim dgorden As Integer = dame_num_drmm(num)
-                If drmm.Item(dgorden).getNombre = tipo Then
+                ' Links that ended (41, 42, 43) are in the list too, but not in drmm.
+                If dgorden <> -1 AndAlso drmm.Item(dgorden).getNombre = tipo Then
                     drmm.Item(dgorden).PausarDescarga()
                     DncMx = DncMx - 1
                     If DncMx = 0 Then

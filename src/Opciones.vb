@@ -362,11 +362,13 @@ Partial Public Class Opciones
             If lista.Count > 0 Then Principal.iniciar(lista)
         End If
         ' Pauses the surplus over the global limit. For example, 7 entries in drmm with a limit of
-        ' 4 give ind = 3, so the first three links in lista are paused. A limit of 0 pauses
-        ' nothing.
+        ' 4 give ind = 3, so the first three running links in lista are paused. A limit of 0
+        ' pauses nothing.
         If drmm.Count > MaxDescParal And MaxDescParal > 0 Then
             Dim ind As Integer = drmm.Count - MaxDescParal
-            Dim lista As List(Of Integer) = LEnlaces.EnlacesNOPorEstado(New ClaseC() {ClaseC.Esperando_Descargar, ClaseC.Reconectando, ClaseC.Descargando, ClaseC.Conectando_Servidor, ClaseC.Esperando_Reintento})
+            ' The states a link in drmm shows: starting, waiting for a slot of its host,
+            ' connecting, downloading, waiting to retry, reconnecting.
+            Dim lista As List(Of Integer) = LEnlaces.EnlacesPorEstado(New ClaseC() {ClaseC.Inicializado, ClaseC.slots_llenos, ClaseC.Reconectando, ClaseC.Descargando, ClaseC.Conectando_Servidor, ClaseC.error_descarga})
             For Each cual As Integer In lista
                 drmm(dame_num_drmm(cual)).PausarDescarga()
                 ' Stops once the surplus is reached. If lista is shorter, fewer downloads are

@@ -103,6 +103,9 @@ Partial Public Class Principal
                     estaerrrapid(0) += 1
                     estaerrrapid(2) += 1
                 Else
+                    ' A link that ends leaves the retry list, so the retry at the end never looks
+                    ' for a link that is no longer in the queue.
+                    LiErrSesion.Remove(ID)
                     ' The package row is read now, because the link is removed further down and np
                     ' is still needed for history and extraction.
                     Dim np As Integer = LEnlaces.VerPorId(ID)(0)
@@ -306,8 +309,11 @@ Partial Public Class Principal
             Else
                 salir = True : PararSB_Click(PararSB, Nothing)
             End If
-            e.Cancel = True
-            Exit Sub
+            ' With nothing left in drmm no FinDescarga will close again, so the close goes on.
+            If Not (salir AndAlso drmm.Count = 0) Then
+                e.Cancel = True
+                Exit Sub
+            End If
         End If
 
         ' Closing is also cancelled while extraction runs. The worker is asked to stop.
@@ -332,6 +338,20 @@ Partial Public Class Principal
         Guardar_opciones()
         guardar_estadisticas()
         reducir_log()
+    End Sub
+
+    Private Sub Principal_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ' The engine's events are shared: a closed window leaves them, as Principal_Load joined
+        ' them, so a thread still running never invokes on a window without a handle.
+        RemoveHandler DGeneral.CambiarEstado, AddressOf CambioApariencia
+        RemoveHandler DGeneral.FinDescarga, AddressOf FinalDescarga
+        RemoveHandler DGeneral.PausarIniciar, AddressOf PausarIniciar
+        RemoveHandler DGeneral.Maximizar, AddressOf Maximizamelo
+        RemoveHandler DGeneral.MostrarCapManual, AddressOf MostrarCapManualV
+        RemoveHandler DGeneral.NumDescargando, AddressOf NumDescargas
+        RemoveHandler DGeneral.VerSiRepetido, AddressOf VerRepetido
+        RemoveHandler DGeneral.InsertarLog, AddressOf Inserta_log
+        RemoveHandler QGeneral.MostrarCapManual, AddressOf MostrarCapManualV
     End Sub
 
     Private Sub AñadirSB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AñadirSM.Click, AñadirSB.Click, AñadirTSM.Click, AñadirTSM3.Click

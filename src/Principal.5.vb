@@ -360,7 +360,11 @@ Partial Public Class Principal
         End If
         For l = 0 To Ids.Count - 1
             ' Starting stops once drmm holds MaxDescParal entries. A limit of 0 means no limit.
-            If drmm.Count = MaxDescParal AndAlso MaxDescParal > 0 Then
+            ' The links left over wait as EnEspera, which terminar_descarga starts as others end.
+            If drmm.Count >= MaxDescParal AndAlso MaxDescParal > 0 Then
+                For i = l To Ids.Count - 1
+                    LEnlaces("estado", Ids(i), False) = ClaseC.EnEspera
+                Next
                 Exit Sub
             Else
                 ' Links whose stored state is not an integer are skipped. All others were just set
@@ -406,6 +410,8 @@ Partial Public Class Principal
         clase.PathDescarga = LEnlaces.DestinoPorID(id)
         If Not clase.PathDescarga.EndsWith("\") Then clase.PathDescarga &= "\"
         clase.Forzado = LEnlaces("forzado", id, False) = "True"
+        ' Marked as started at once, so a stop before the engine's first report still finds it.
+        LEnlaces("estado", id, False) = ClaseC.Inicializado
         clase.esteThread = New Threading.Thread(AddressOf clase.Descargar)
         clase.esteThread.IsBackground = True
         clase.esteThread.Start()

@@ -96,9 +96,13 @@ Namespace RDHost
             Public Property VCuentas As New GuardaCuentas
         End Class
 
-        ''' <summary>Datos de un enlace: texto por clave; una clave que falta se lee como "".</summary>
+        ''' <summary>
+        ''' Datos de un enlace: texto por clave, sin distinguir mayúsculas (las columnas de la lista
+        ''' piden "Estado", "Archivo"... y el programa escribe "estado", "archivo"...); una clave que
+        ''' falta se lee como "".
+        ''' </summary>
         Public Class DatosEnlaces
-            Private ReadOnly d As New Dictionary(Of String, String)
+            Private ReadOnly d As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
 
             Default Public Property Item(ByVal key As String) As String
                 Get
@@ -154,6 +158,7 @@ Namespace RDHost
         Private Shared ReadOnly MaximoHost As New Dictionary(Of String, Integer)
         ' Límite de velocidad común a todas las descargas: momento en que puede leerse el siguiente bloque.
         Private Shared ReadOnly Cerrojo As New Object
+        Private Shared ReadOnly Repetidos As New Object
         Private Shared SiguienteLectura As Long
 
         Shared Sub New()
@@ -370,9 +375,12 @@ Namespace RDHost
             Return MaxDParalelas
         End Function
 
-        ''' <summary>Espera (estado slots_llenos) a que este host tenga un hueco libre. False si se detiene antes.</summary>
+        ''' <summary>
+        ''' Espera (estado slots_llenos) a que este host tenga un hueco libre. Mira cada cuarto de
+        ''' segundo; el estado cuenta los segundos de 5 en 5. False si se detiene antes.
+        ''' </summary>
         Private Function EsperarHueco() As Boolean
-            Dim avisado As Boolean = False
+            Dim paso As Integer = 0
             Do
                 SyncLock Cerrojo
                     Dim n As Integer = 0
@@ -383,13 +391,11 @@ Namespace RDHost
                         Return True
                     End If
                 End SyncLock
-                If Not avisado Then
-                    Log("Sin huecos libres para " & nombre & ", esperando: " & link)
-                    Estado(ClaseC.slots_llenos, nombre)
-                    avisado = True
-                End If
+                If paso = 0 Then Log("Sin huecos libres para " & nombre & ", esperando: " & link)
+                If paso Mod 4 = 0 Then Estado(ClaseC.slots_llenos, CStr(5 - (paso \ 4) Mod 5))
                 If PararDescarga Then Return False
                 Thread.Sleep(250)
+                paso += 1
             Loop
         End Function
 
@@ -408,9 +414,15 @@ Namespace RDHost
                     Log("Conectando con " & link & If(Opc.Proxy, " a través del proxy " & Opc.ServidorP & ":" & Opc.PuertoP, ""))
                     Using resp As HttpWebResponse = CType(Red.Peticion(link, Opc, "GET").GetResponse(), HttpWebResponse)
                         Dim nom As String = Red.NombreArchivo(resp)
-                        Opc.Ignorar = False
-                        RaiseEvent VerSiRepetido(nom, link)
-                        If Opc.Ignorar AndAlso Not Forzado Then
+                        ' La respuesta llega en Opc.Ignorar, que comparten todas las descargas.
+                        Dim repetido As Boolean
+                        SyncLock Repetidos
+                            Opc.Ignorar = False
+                            RaiseEvent VerSiRepetido(nom, link)
+                            repetido = Opc.Ignorar
+                        End SyncLock
+                        ' IgnoDesc es la opción "No descargar los archivos que ya se han descargado".
+                        If repetido AndAlso Opc.IgnoDesc AndAlso Not Forzado Then
                             Archivo = "&REPETIDO&" & nom
                             Return
                         End If
@@ -425,6 +437,10 @@ Namespace RDHost
                     Dim r As HttpWebResponse = CType(ex.Response, HttpWebResponse)
                     NombreError = CInt(r.StatusCode) & " " & r.StatusDescription
                     r.Close()
+                Catch ex As WebException
+                    ' Sin respuesta (conexión rechazada, tiempo agotado): "@" y una clave de Resources.
+                    Log(link & ": " & ex.Message)
+                    NombreError = "@DG_NoResponde"
                 Catch ex As Exception
                     NombreError = ex.Message
                 End Try
@@ -433,7 +449,7 @@ Namespace RDHost
                 intento += 1
                 Log(String.Format("Fallo en {0} ({1}); reintento {2} de {3} en {4} s", link, NombreError, intento, Opc.NumReintentosMax, Opc.TimEsperaReint))
                 For seg As Integer = Opc.TimEsperaReint To 1 Step -1
-                    Estado(ClaseC.Esperando_Reintento, seg.ToString)
+                    Estado(ClaseC.error_descarga, seg.ToString)
                     For k As Integer = 1 To 4
                         If PararDescarga Then Return
                         Thread.Sleep(250)
@@ -501,7 +517,13 @@ Namespace RDHost
                 SiguienteLectura = turno + CLng(n * TimeSpan.TicksPerSecond / (limite * 1024.0))
                 espera = turno - ahora
             End SyncLock
-            If espera > 0 Then Thread.Sleep(CInt(espera \ TimeSpan.TicksPerMillisecond))
+            ' A tramos, para atender enseguida a PararDescarga.
+            Dim hasta As Long = Date.UtcNow.Ticks + espera
+            Do Until PararDescarga
+                Dim ms As Long = (hasta - Date.UtcNow.Ticks) \ TimeSpan.TicksPerMillisecond
+                If ms <= 0 Then Exit Do
+                Thread.Sleep(CInt(Math.Min(ms, 250)))
+            Loop
         End Sub
 
 #End Region
