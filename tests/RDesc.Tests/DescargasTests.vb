@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>
 ''' Descargas: los enlaces de la cola bajan de un servidor HTTP local al que el programa llega por
 ''' su ajuste de proxy; se paran, terminan en el historial, fallan, se repiten y se comprueban.
@@ -9,14 +7,14 @@ Public Class DescargasTests
 
     Private p As Principal
     Private ReadOnly srv As New Servidor
-    Private ReadOnly carpeta As String = Path.Combine(Application.StartupPath, "descargas")
+    Private ReadOnly carpeta As String = IO.Path.Combine(Application.StartupPath, "descargas")
     Private ReadOnly contestadosAntes As Integer = Contestados
 
     Sub New()
         p = Ventana()
         srv.UsarComoProxy()
-        If Directory.Exists(carpeta) Then Directory.Delete(carpeta, True)
-        Directory.CreateDirectory(carpeta)
+        If IO.Directory.Exists(carpeta) Then IO.Directory.Delete(carpeta, True)
+        IO.Directory.CreateDirectory(carpeta)
         LEnlaces.ClearAll()
         LHistorial.ClearAll()
         LiErrSesion.Clear()
@@ -116,7 +114,7 @@ Public Class DescargasTests
         Next
         LimitHis = 2
         GuardaComent = True
-        Dim id As Integer = Meter("hola", "clave", "http://www.megaupload.com/?d=ABC")(0)
+        Meter("hola", "clave", "http://www.megaupload.com/?d=ABC")
         Dim tc As String = LEnlaces.TickCount(0)
         Dim descargas As Integer = estaerapid(2)
         Try
@@ -127,16 +125,16 @@ Public Class DescargasTests
             Assert.False(p.PlaySB.Enabled)
             Assert.True(Hasta(Function() LEnlaces.CountAllEnlaces = 0))
 
-            Assert.Equal(Datos(30000), File.ReadAllBytes(Path.Combine(carpeta, "peli.avi")))
+            Assert.Equal(Datos(30000), IO.File.ReadAllBytes(IO.Path.Combine(carpeta, "peli.avi")))
             Assert.Equal(tc, LHistorial.TickCount(0))
             Assert.Equal("41", LHistorial("estado", 0, 0, False))
             Assert.Equal("peli.avi", LHistorial("archivo", 0, 0, False))
             Assert.Equal("30000", LHistorial("tamaño", 0, 0, False))
             Assert.Equal(2, LHistorial.CountAllEnlaces)
             Assert.Equal("uno.bin", LHistorial("archivo", 1, 0, False))
-            Assert.Equal({"http://www.megaupload.com/?d=ABC -- peli.avi -- clave -- hola"}, File.ReadAllLines(Path.Combine(carpeta, "ComentRD.txt")))
+            Assert.Equal({"http://www.megaupload.com/?d=ABC -- peli.avi -- clave -- hola"}, IO.File.ReadAllLines(IO.Path.Combine(carpeta, "ComentRD.txt")))
             Assert.Equal(descargas + 1, estaerapid(2))
-            Assert.Equal(CStr(estaerapid(0)), New CIniClass(Path.Combine(Application.StartupPath, "config.dat")).LeeIni("Estadisticas0", "EstaERapid", ""))
+            Assert.Equal(CStr(estaerapid(0)), New CIniClass(IO.Path.Combine(Application.StartupPath, "config.dat")).LeeIni("Estadisticas0", "EstaERapid", ""))
             Assert.False(p.PararSB.Enabled)
         Finally
             LimitHis = LimiteMaximoHistorial
@@ -160,7 +158,7 @@ Public Class DescargasTests
         Assert.Equal("33", Estado(id))
         Assert.True(p.PlaySB.Enabled)
         Assert.False(p.PararSB.Enabled)
-        Assert.True(New FileInfo(Path.Combine(carpeta, "lento.rar")).Length < 300000)
+        Assert.True(New IO.FileInfo(IO.Path.Combine(carpeta, "lento.rar")).Length < 300000)
     End Sub
 
     ''' <summary>Iniciar seleccionados arranca la fila elegida; Parar seleccionados pregunta y solo para con Sí.</summary>
@@ -198,7 +196,7 @@ Public Class DescargasTests
         Meter("", "", "http://www.megaupload.com/?d=NUEVO")
         p.iniciar_añadidos()
         Assert.True(Hasta(Function() LHistorial.CountAllEnlaces = 1))
-        Assert.True(File.Exists(Path.Combine(carpeta, "nuevo.bin")))
+        Assert.True(IO.File.Exists(IO.Path.Combine(carpeta, "nuevo.bin")))
     End Sub
 
     ''' <summary>Con IniciarAb la cola guardada arranca al abrir el programa.</summary>
@@ -210,12 +208,12 @@ Public Class DescargasTests
         Try
             p.Close()
             Assert.True(p.IsDisposed)
-            ' CLista.Load joins the lines of enlaces.dat by CRLF, the line end the program writes on Windows.
-            Dim dat As String = Path.Combine(Application.StartupPath, "enlaces.dat")
-            File.WriteAllText(dat, File.ReadAllText(dat).Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf))
+            ' CLista.Load une las líneas de enlaces.dat por CRLF, el fin de línea que el programa escribe en Windows.
+            Dim dat As String = IO.Path.Combine(Application.StartupPath, "enlaces.dat")
+            IO.File.WriteAllText(dat, IO.File.ReadAllText(dat).Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf))
             p = Ventana()
             Assert.True(Hasta(Function() LHistorial.CountAllEnlaces = 1))
-            Assert.True(File.Exists(Path.Combine(carpeta, "al.abrir")))
+            Assert.True(IO.File.Exists(IO.Path.Combine(carpeta, "al.abrir")))
         Finally
             IniciarAb = False
             Guardar_opciones()
@@ -236,7 +234,7 @@ Public Class DescargasTests
         Assert.True(Hasta(Function() p.IsDisposed, 3000))
         Assert.Equal(0, drmm.Count)
         Assert.Equal("33", Estado(id))
-        Assert.Contains("<En=""http://rapidshare.com/files/4/grande.rar""/>", File.ReadAllText(Path.Combine(Application.StartupPath, "enlaces.dat")))
+        Assert.Contains("<En=""http://rapidshare.com/files/4/grande.rar""/>", IO.File.ReadAllText(IO.Path.Combine(Application.StartupPath, "enlaces.dat")))
         salir = False
         p = Ventana()
 
@@ -302,15 +300,15 @@ Public Class DescargasTests
     <Fact>
     Sub RepetidoSeIgnoraYForzarLoDescarga()
         srv.Poner("/?nuevo", Datos(500), "Content-Disposition: attachment; filename=""doble.zip""")
-        File.WriteAllText(Path.Combine(carpeta, "doble.zip"), "viejo")
+        IO.File.WriteAllText(IO.Path.Combine(carpeta, "doble.zip"), "viejo")
         LHistorial.AddPaquete("Viejo", carpeta & "\", "", False, 5)
         LHistorial.AddEnlace(0, Descargado("http://www.mediafire.com/?viejo", "doble.zip"))
-        Dim id As Integer = Meter("", "", "http://www.mediafire.com/?nuevo")(0)
+        Meter("", "", "http://www.mediafire.com/?nuevo")
         p.PlaySB.PerformClick()
         Assert.True(Hasta(Function() LEnlaces.CountAllEnlaces = 0 AndAlso drmm.Count = 0))
         Assert.Equal("43", LHistorial("estado", 0, 0, False))
         Assert.Equal("doble.zip", LHistorial("archivo", 0, 0, False))
-        Assert.Equal("viejo", File.ReadAllText(Path.Combine(carpeta, "doble.zip")))
+        Assert.Equal("viejo", IO.File.ReadAllText(IO.Path.Combine(carpeta, "doble.zip")))
 
         IniciarAñ = True
         p.TabControl1.SelectedIndex = 1
@@ -319,7 +317,7 @@ Public Class DescargasTests
         p.TabControl1.SelectedIndex = 0
         Assert.True(Hasta(Function() LEnlaces.CountAllEnlaces = 0 AndAlso drmm.Count = 0))
         Assert.Equal("41", LHistorial("estado", 0, 0, False))
-        Assert.Equal(Datos(500), File.ReadAllBytes(Path.Combine(carpeta, "doble.zip")))
+        Assert.Equal(Datos(500), IO.File.ReadAllBytes(IO.Path.Combine(carpeta, "doble.zip")))
 
         ' Sin "No descargar los archivos que ya se han descargado" (IgnoDesc) el repetido baja.
         OpcDescarga.IgnoDesc = False
@@ -328,7 +326,7 @@ Public Class DescargasTests
         p.PlaySB.PerformClick()
         Assert.True(Hasta(Function() LEnlaces.CountAllEnlaces = 0 AndAlso drmm.Count = 0))
         Assert.Equal("41", LHistorial("estado", 0, 0, False))
-        Assert.Equal(Datos(700), File.ReadAllBytes(Path.Combine(carpeta, "doble.zip")))
+        Assert.Equal(Datos(700), IO.File.ReadAllBytes(IO.Path.Combine(carpeta, "doble.zip")))
     End Sub
 
     ''' <summary>
@@ -398,16 +396,16 @@ Public Class DescargasTests
     ''' <summary>Al cerrar, log.txt (el de la carpeta del programa) se recorta a sus 2000 últimas líneas.</summary>
     <Fact>
     Sub AlSalirSeRecortaElLog()
-        Dim log As String = Path.Combine(Application.StartupPath, "log.txt")
-        File.WriteAllLines(log, Enumerable.Range(1, 2100).Select(Function(i) "linea " & i))
+        Dim log As String = IO.Path.Combine(Application.StartupPath, "log.txt")
+        IO.File.WriteAllLines(log, Enumerable.Range(1, 2100).Select(Function(i) "linea " & i))
         Dim dir As String = Environment.CurrentDirectory
-        Environment.CurrentDirectory = Path.GetTempPath
+        Environment.CurrentDirectory = IO.Path.GetTempPath
         Try
             p.Close()
         Finally
             Environment.CurrentDirectory = dir
         End Try
-        Dim lineas() As String = File.ReadAllLines(log)
+        Dim lineas() As String = IO.File.ReadAllLines(log)
         Assert.Equal(2000, lineas.Length)
         Assert.Equal("linea 2100", lineas.Last)
     End Sub
@@ -416,7 +414,7 @@ Public Class DescargasTests
     <Fact>
     Sub ComprobarEnlacesDeLaCola()
         srv.Poner("/files/8/esta.rar", "x")
-        Dim ids As List(Of Integer) = Meter("", "", "http://rapidshare.com/files/8/esta.rar", "http://rapidshare.com/files/8/no.rar")
+        Meter("", "", "http://rapidshare.com/files/8/esta.rar", "http://rapidshare.com/files/8/no.rar")
         p.ListaVEnlaces.SelectedIndices.Clear()
         For i As Integer = 0 To p.ListaVEnlaces.VirtualListSize - 1
             p.ListaVEnlaces.SelectedIndices.Add(i)
