@@ -16,6 +16,11 @@ Partial Public Class Opciones
         CancelarBT.Location = p
         p.X += CancelarBT.Width + y
         DefectoBT.Location = p
+        ' Opciones is used as the default instance, so Load runs again on every ShowDialog: the
+        ' rows built by the last one go first, or listaCB and listaTB would map stale boxes.
+        listaCB.Clear() : listaTB.Clear() : antmax.Clear() : ListBox2.Items.Clear()
+        Panel2.Controls.Clear()
+        Panel3.Controls.Clear() : Panel3.Controls.Add(Label32)
         ' Rows per column are the ceiling of half the DG count: 5 classes give -Int(-2.5) = 3
         ' rows, with columns 130 px apart and rows 23 px apart. The count of zero gives 0, so cont
         ' never matches and every box stays in one column.
@@ -168,11 +173,11 @@ Partial Public Class Opciones
         CheckBox40.Checked = CI3d
         PictureBox2.BackColor = CIcolorfondo
         PictureBox3.BackColor = CIcolorletras
-        ' A caller may put a page index in Tag to open on that page. The index is replaced by ""
-        ' once used.
+        ' A caller may put a page index in Tag to open on that page. The index is cleared once
+        ' used, so the next opening starts on page 0.
         If Me.Tag IsNot Nothing Then
             ListBox1.SelectedIndex = Me.Tag
-            Me.Tag = ""
+            Me.Tag = Nothing
         Else
             ListBox1.SelectedIndex = 0
         End If
@@ -249,8 +254,11 @@ Partial Public Class Opciones
         ReintError = CheckBox13.Checked
         GuardaComent = CheckBox14.Checked
         BorrarHis = CheckBox16.Checked
-        ' Int32.Parse throws on empty or non-digit text, and by then the settings above are
-        ' already assigned.
+        ' The numeric boxes keep only digits (TextBox2_TextChanged); an emptied one counts as 0,
+        ' which the floors below raise, so Int32.Parse gets a number.
+        For Each tb As TextBox In New TextBox() {TextBox2, TextBox3, TextBox4, TextBox5, TextBox12, TextBox15, TextBox7}
+            If tb.Text = "" Then tb.Text = "0"
+        Next
         LimitHis = Int32.Parse(TextBox2.Text)
         ' Out-of-range values become 2000, so 0 and 5000 both store 2000.
         If LimitHis < 1 Or LimitHis > 2000 Then LimitHis = 2000
@@ -390,7 +398,7 @@ Partial Public Class Opciones
     ''' Only digits and control characters are kept. Any other character restores the last accepted
     ''' text held in Tag, so typing "12a" brings back "12".
     ''' </summary>
-    Private Sub TextBox2_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox7.TextChanged
+    Private Sub TextBox2_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox2.TextChanged, TextBox3.TextChanged, TextBox4.TextChanged, TextBox5.TextChanged, TextBox12.TextChanged, TextBox15.TextChanged, TextBox7.TextChanged
         For i As Integer = 0 To sender.text.length - 1
             If Not (Char.IsDigit(sender.text, i) Or Char.IsControl(sender.text, i)) Then
                 sender.text = sender.tag
@@ -439,10 +447,10 @@ Partial Public Class Opciones
     End Sub
 
     ''' <summary>
-    ''' One handler serves all eight swatches, and the colour changes only when the dialog returns
-    ''' OK.
+    ''' One handler serves all ten swatches (the info box's PictureBox2 and PictureBox3 too), and
+    ''' the colour changes only when the dialog returns OK.
     ''' </summary>
-    Private Sub PicB1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PicB9.Click, PicB8.Click, PicB7.Click, PicB3.Click, PicB2.Click, PicB1.Click, PicB4.Click, PicB10.Click
+    Private Sub PicB1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PicB9.Click, PicB8.Click, PicB7.Click, PicB3.Click, PicB2.Click, PicB1.Click, PicB4.Click, PicB10.Click, PictureBox2.Click, PictureBox3.Click
         If ColD.ShowDialog = Windows.Forms.DialogResult.OK Then
             sender.BackColor = ColD.Color
         End If
@@ -462,7 +470,8 @@ Partial Public Class Opciones
         Dim lta As String() = dame_lista_tareas()
         ' TPhora, TPtarea and TPborrar are parallel lists sharing one index. Entries are added at
         ' once, not only when Aceptar is pressed.
-        TPhora.Add(DateTimePicker1.Value.TimeOfDay)
+        ' Whole seconds: the picker starts at Now, whose fraction would stay in the task's time.
+        TPhora.Add(New TimeSpan(DateTimePicker1.Value.Hour, DateTimePicker1.Value.Minute, DateTimePicker1.Value.Second))
         ' ComboBox1 was filled from the same list in the same order, so its index selects the
         ' matching "name,value" entry, and the value part is stored.
         TPtarea.Add(lta(ComboBox1.SelectedIndex).Split(","c)(1))
@@ -471,6 +480,102 @@ Partial Public Class Opciones
         For i As Integer = 0 To TPhora.Count - 1
             ListBox2.Items.Add(TPhora(i).ToString & " -- " & TareaPorValor(TPtarea(i)))
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Removes the selected task from ListBox2 and from the three parallel lists at once, as
+    ''' Button11 adds it.
+    ''' </summary>
+    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
+        Dim i As Integer = ListBox2.SelectedIndex
+        If i = -1 Then Exit Sub
+        TPhora.RemoveAt(i)
+        TPtarea.RemoveAt(i)
+        TPborrar.RemoveAt(i)
+        ListBox2.Items.RemoveAt(i)
+    End Sub
+
+    Private Sub ListBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox2.SelectedIndexChanged
+        Button12.Enabled = CheckBox20.Checked And ListBox2.SelectedIndex > -1
+    End Sub
+
+    Private Sub CheckBox35_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox35.CheckedChanged, CheckBox36.CheckedChanged, CheckBox37.CheckedChanged, CheckBox38.CheckedChanged, CheckBox39.CheckedChanged, CheckBox40.CheckedChanged, PictureBox2.BackColorChanged, PictureBox3.BackColorChanged
+        actualizar_previa_cuadroinfo()
+    End Sub
+
+    ''' <summary>
+    ''' After PreguntaPorDefecto, puts in the boxes the values cargar_opciones gives when config.dat
+    ''' holds none; they apply on Aceptar like any other change. The Run key (CheckBox1) is not in
+    ''' config.dat and the scheduled tasks are kept as soon as they are added, so both stay.
+    ''' </summary>
+    Private Sub DefectoBT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DefectoBT.Click
+        If MessageBox.Show(DameCadena("PreguntaPorDefecto"), DameCadena("OpcionesPorDefecto"), MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> Windows.Forms.DialogResult.Yes Then Exit Sub
+        CheckBox2.Checked = False
+        CheckBox3.Checked = False
+        CheckBox4.Checked = False
+        CheckBox5.Checked = False
+        CheckBox6.Checked = True
+        CheckBox7.Checked = True
+        CheckBox8.Checked = False
+        For Each cb As CheckBox In listaCB
+            cb.Checked = False
+        Next
+        CheckBox32.Checked = False
+        CheckBox11.Checked = False
+        TextBox1.Text = "c:\downloads\"
+        CheckBox12.Checked = True
+        CheckBox13.Checked = False
+        CheckBox14.Checked = True
+        CheckBox16.Checked = False
+        TextBox2.Text = LimiteMaximoHistorial
+        TextBox3.Text = 15
+        TextBox4.Text = 30
+        TextBox5.Text = 5
+        TextBox12.Text = 0
+        TextBox15.Text = 0
+        For i As Integer = 0 To listaTB.Count - 1
+            For j As Integer = 0 To ListaClasesDG.Count - 1
+                If listaTB(i).Tag = ListaClasesDG(j).getNombre Then listaTB(i).Text = ListaClasesDG(j).getMaxDefecto
+            Next
+        Next
+        CheckBox17.Checked = False
+        TextBox6.Text = ""
+        TextBox14.Text = ""
+        TextBox7.Text = 0
+        CheckBox18.Checked = False
+        TextBox8.Text = ""
+        TextBox9.Text = ""
+        TextBox10.Text = ""
+        TextBox11.Text = ""
+        PicB1.BackColor = Drawing.Color.FromArgb(&HFFFFEBCD)
+        PicB2.BackColor = Drawing.Color.FromArgb(&HFFFFFFFF)
+        PicB3.BackColor = Drawing.Color.FromArgb(&HFF000000)
+        PicB4.BackColor = Drawing.Color.FromArgb(&HFFFFFFFF)
+        PicB7.BackColor = Drawing.Color.FromArgb(&HFFAFEEEE)
+        PicB8.BackColor = Drawing.Color.FromArgb(&HFFFFFFFF)
+        PicB9.BackColor = Drawing.Color.FromArgb(&HFF000000)
+        PicB10.BackColor = Drawing.Color.FromArgb(&HFFFFFFFF)
+        CheckBox20.Checked = False
+        CheckBox53.Checked = True
+        CheckBox54.Checked = True
+        CheckBox55.Checked = False
+        CheckBox56.Checked = False
+        CheckBox52.Checked = False
+        CheckBox50.Checked = False
+        TextBox18.Text = ""
+        CheckBox47.Checked = False
+        TextBox19.Text = ""
+        CheckBox48.Checked = True
+        TextBox20.Text = Application.StartupPath & "\sonidos\Big_clun-Public_D-348.wav"
+        CheckBox19.Checked = True
+        CheckBox35.Checked = True
+        CheckBox36.Checked = True
+        CheckBox37.Checked = False
+        CheckBox38.Checked = False
+        CheckBox39.Checked = True
+        CheckBox40.Checked = True
+        PictureBox2.BackColor = Drawing.Color.FromArgb(&HFF000000)
+        PictureBox3.BackColor = Drawing.Color.FromArgb(&HFFFFFFFF)
     End Sub
 
     ' Per-host boxes built in Load: ignore flags in Panel2 and parallel limits in Panel3.
