@@ -6,6 +6,9 @@ Public Class ArranqueTests
     ''' </summary>
     <Fact>
     Sub ArrancaSaleYRecuerdaLasOpciones()
+        ' Otro test puede haber abierto ya la ventana: se cierra antes, para arrancar de cero.
+        If RDesc.My.MyProject.Forms.Principal.Visible Then RDesc.My.MyProject.Forms.Principal.Close()
+        Dim antes As Integer = Contestados
         For Each f As String In {"config.dat", "enlaces.dat", "enlaces.bak", "historial.dat", "extraer.dat"}
             IO.File.Delete(IO.Path.Combine(Application.StartupPath, f))
         Next
@@ -13,7 +16,7 @@ Public Class ArranqueTests
         Dim p As Principal = RDesc.My.MyProject.Forms.Principal
         p.Show()
         Esperar(500)
-        Assert.Equal(1, Contestados)
+        Assert.Equal(antes + 1, Contestados)
         Assert.Equal(25, ListaClasesDG.Count)
         Assert.True(p.ListaVEnlaces.Columns.Count > 0)
         Assert.Equal(0, LEnlaces.CountAllEnlaces)
@@ -28,7 +31,7 @@ Public Class ArranqueTests
         p = RDesc.My.MyProject.Forms.Principal
         p.Show()
         Esperar(500)
-        Assert.Equal(1, Contestados)
+        Assert.Equal(antes + 1, Contestados)
         Assert.Equal(77, OpcDescarga.LimiteVelocidad)
         p.Close()
     End Sub
