@@ -1735,15 +1735,14 @@ Module Modulo
     End Function
 
     ''' <summary>
-    ''' Writes under LocalMachine, which normally needs administrator rights. CreateSubKey opens
-    ''' the Run key for writing, or makes it where the store lacks it (Mono's own registry); any
-    ''' access error ends in the Catch with False. A path containing spaces and not already quoted
-    ''' is wrapped in double quotes, so C:\Program Files\App\app.exe is stored quoted and read by
-    ''' Windows as one path.
+    ''' Writes under LocalMachine, which normally needs administrator rights. OpenSubKey gives
+    ''' Nothing when the key cannot be opened, and that or any access error ends in the Catch with
+    ''' False. A path containing spaces and not already quoted is wrapped in double quotes, so
+    ''' C:\Program Files\App\app.exe is stored quoted and read by Windows as one path.
     ''' </summary>
     Public Function ponerEnInicio(ByVal nombreClave As String, ByVal nombreApp As String) As Boolean
         Try
-            Dim rk As RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Run")
+            Dim rk As RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
             If Not nombreApp.StartsWith("""") AndAlso nombreApp.IndexOf(" ") > -1 Then
                 nombreApp = """" & nombreApp & """"
             End If
