@@ -98,7 +98,7 @@ Namespace RDHost
 
         ''' <summary>Datos de un enlace: texto por clave; una clave que falta se lee como "".</summary>
         Public Class DatosEnlaces
-            Private ReadOnly d As New Dictionary(Of String, String)
+            Private ReadOnly d As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
 
             Default Public Property Item(ByVal key As String) As String
                 Get
