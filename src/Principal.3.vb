@@ -134,9 +134,11 @@ Partial Public Class Principal
         Else
 
             ' A failed sound must not stop the captcha dialog. Sonidos(2, 1) is the "True"/"False"
-            ' switch and Sonidos(2, 0) is the file played.
+            ' switch and Sonidos(2, 0) is the file played. A missing file (the default one is not
+            ' shipped) is skipped: played in the background it fails on another thread, out of
+            ' reach of this Try, and under Mono that ends the program.
             Try
-                If Sonidos(2, 1) = "True" Then My.Computer.Audio.Play(Sonidos(2, 0), AudioPlayMode.Background)
+                If Sonidos(2, 1) = "True" AndAlso IO.File.Exists(Sonidos(2, 0)) Then My.Computer.Audio.Play(Sonidos(2, 0), AudioPlayMode.Background)
             Catch ex As Exception
 
             End Try

@@ -168,6 +168,8 @@ Partial Public Class Principal
         ' Both controls share one drop-down, so the toolbar button shows the same speed-limit
         ' items as the menu.
         LimiteVelBS.DropDown = LimiteVelocidadSM.DropDown
+        ' Under Mono the shared drop-down shows no check marks unless it keeps the menu's renderer.
+        LimiteVelocidadSM.DropDown.Renderer = MenuStrip1.Renderer
 
         poner_nombres_controles()
 

@@ -593,10 +593,12 @@ Partial Public Class Principal
    Public Sub mostrar()
 
       If Me.WindowState = System.Windows.Forms.FormWindowState.Minimized Or Not Me.Visible Then
-         CuadroInfo.Close()
-         NI.Visible = False
          Me.Visible = True
          Me.WindowState = EstaPrincipal
+         ' Only after the restore: shown while still minimised, the window gets a SizeChanged
+         ' that puts the tray icon and the info box back.
+         CuadroInfo.Close()
+         NI.Visible = False
       End If
       ' Switching TopMost on and then off brings the window to the front without keeping it on
       ' top.

@@ -119,6 +119,8 @@ Partial Public Class Principal
                 If nombre2 <> "" Then CMErrores.Items(p).Text = nombre2
             Else
                 nombre2 = DameCadena(CMErrores.Items(p).Name.Replace("TSM2", "SM") + "_Text")
+                ' An item with no main-menu twin (ForzarTSM2) has a key of its own.
+                If nombre2 = "" Then nombre2 = DameCadena(CMErrores.Items(p).Name + "_Text")
                 If nombre2 <> "" Then CMErrores.Items(p).Text = nombre2
             End If
         Next
@@ -131,7 +133,8 @@ Partial Public Class Principal
         LimiteVelocidadTSM3.Text = DameCadena("LimiteVelocidadSM_Text")
         SLTSM3.Text = DameCadena("SinLimiteToolStripMenuItem_Text")
         MTSM3.Text = DameCadena("ManualSM_Text")
-        ReconTSM3.Text = DameCadena("ReconecSB_ToolTipText")
+        ' After the toolbar loop, which gave ReconecSB its fixed tooltip: both texts follow the state.
+        señalar_reconector()
         AñadirTSM3.Text = DameCadena("AñadirSM_Text")
         OpcionesTSM3.Text = DameCadena("OpcionesSM_Text")
         AcercadeTSM3.Text = DameCadena("AcercaSM_Text")
@@ -185,11 +188,19 @@ Partial Public Class Principal
     End Sub
 
     Private Sub ConfigurarFGSM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConfigurarFGSM.Click
-        Process.Start("http://www.descargas.example/noticias/28/Como-configurar-FlashGot/")
+        ' Without a browser (or a shell that opens addresses) nothing opens.
+        Try
+            Process.Start("http://www.descargas.example/noticias/28/Como-configurar-FlashGot/")
+        Catch ex As Exception
+        End Try
     End Sub
 
     Private Sub ConfigurarRCSM_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ConfigurarRCSM.Click
-        Process.Start("http://www.descargas.example/noticias/23/Como-configurar-y-activar-el-reconector/")
+        ' Without a browser (or a shell that opens addresses) nothing opens.
+        Try
+            Process.Start("http://www.descargas.example/noticias/23/Como-configurar-y-activar-el-reconector/")
+        Catch ex As Exception
+        End Try
     End Sub
 
     Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
