@@ -287,8 +287,8 @@ Partial Public Class Opciones
         OpcDescarga.EsperarTermino = CheckBox17.Checked
         OpcDescarga.Reconector = TextBox6.Text
         OpcDescarga.ParamReconec = TextBox14.Text.Trim
-        ' Clearing the reconnector path also unchecks ReconecSB in the main window.
-        If OpcDescarga.Reconector = "" Then Principal.ReconecSB.Checked = False
+        ' Clearing the reconnector path also turns the reconnector off in the main window.
+        If OpcDescarga.Reconector = "" Then OpcDescarga.Reconectar = False : Principal.señalar_reconector()
         OpcDescarga.TiemEspReconec = Int32.Parse(TextBox7.Text)
         OpcDescarga.Proxy = CheckBox18.Checked
         OpcDescarga.ServidorP = TextBox8.Text
@@ -481,23 +481,27 @@ Partial Public Class Opciones
     Private antmaxdespparal As Integer
 
     ''' <summary>
-    ''' Shows in PreviaLA how the info box will look: one sample line per checked item, the two
-    ''' chosen colours and the 3D or flat border.
+    ''' Shows in PreviaLA how the info box will look, drawn as CuadroInfo draws it: one sample
+    ''' download with the checked items, then the total speed and the queue, in the two chosen
+    ''' colours, with the 3D border or none.
     ''' </summary>
-    Private Sub actualizar_previa_cuadroinfo()
+    Private Sub actualizar_previa_cuadroinfo() Handles CheckBox35.CheckedChanged, CheckBox36.CheckedChanged, CheckBox37.CheckedChanged, _
+        CheckBox38.CheckedChanged, CheckBox39.CheckedChanged, CheckBox40.CheckedChanged, PictureBox2.BackColorChanged, PictureBox3.BackColorChanged
         Dim lineas As New List(Of String)
-        If CheckBox35.Checked Then lineas.Add("Servidor: rapid")
-        If CheckBox36.Checked Then lineas.Add("Estado: Descargando")
-        If CheckBox37.Checked Then lineas.Add("Velocidad: 85 KB/s")
-        If CheckBox38.Checked Then lineas.Add("Velocidad total: 170 KB/s")
-        If CheckBox39.Checked Then lineas.Add("En cola: 3")
+        Dim partes As New List(Of String)
+        If CheckBox35.Checked Then partes.Add("rapid")
+        If CheckBox36.Checked Then partes.Add("45" & DameCadena("DG_PCCompletado"))
+        If CheckBox37.Checked Then partes.Add("85 KB/s")
+        If partes.Count > 0 Then lineas.Add(String.Join(" - ", partes.ToArray))
+        If CheckBox38.Checked Then lineas.Add(String.Format(DameCadena("Modulo_VelocidadKB"), 85))
+        If CheckBox39.Checked Then lineas.Add(DameCadena("EnCola") & ": 3")
         PreviaLA.Text = String.Join(vbCrLf, lineas.ToArray)
         PreviaLA.BackColor = PictureBox2.BackColor
         PreviaLA.ForeColor = PictureBox3.BackColor
         If CheckBox40.Checked Then
             PreviaLA.BorderStyle = BorderStyle.Fixed3D
         Else
-            PreviaLA.BorderStyle = BorderStyle.FixedSingle
+            PreviaLA.BorderStyle = BorderStyle.None
         End If
     End Sub
 
