@@ -592,8 +592,7 @@ Partial Public Class Opciones
     ''' download with the checked items, then the total speed and the queue, in the two chosen
     ''' colours, with the 3D border or none.
     ''' </summary>
-    Private Sub actualizar_previa_cuadroinfo() Handles CheckBox35.CheckedChanged, CheckBox36.CheckedChanged, CheckBox37.CheckedChanged, _
-        CheckBox38.CheckedChanged, CheckBox39.CheckedChanged, CheckBox40.CheckedChanged, PictureBox2.BackColorChanged, PictureBox3.BackColorChanged
+    Private Sub actualizar_previa_cuadroinfo()
         Dim lineas As New List(Of String)
         Dim partes As New List(Of String)
         If CheckBox35.Checked Then partes.Add("rapid")
