@@ -7,6 +7,9 @@ Public Class Añadir
     Public PathInicial As String
 
     Private Sub Añadir_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' The buttons are placed again here: the Resize at construction runs before the form is
+        ' scaled, which leaves Cancelar partly outside the form.
+        Añadir_Resize(Me, EventArgs.Empty)
         Dim espacio As Rectangle = Screen.PrimaryScreen.WorkingArea
         If espacio.Height < Me.Height Then
             Me.Height = Screen.PrimaryScreen.WorkingArea.Height - 20

@@ -1417,7 +1417,7 @@ Public Class CLista
                            )
                         todos(j) = todos(j - inter)
                         j = j - inter
-                        If j <= inter Then Exit While
+                        If j < inter Then Exit While
                     End While
                     todos(j) = temp
                 Next
@@ -1476,7 +1476,7 @@ Public Class CLista
                         temporal.Item(j) = temporal.Item(j - inter)
                         j = j - inter
 
-                    Loop While j > inter
+                    Loop While j >= inter
                     temporal.Item(j) = CType(temp, String)
                 Next
             End While
@@ -1536,7 +1536,7 @@ Public Class CLista
                             )
                             todos(i).Links(k) = todos(i).Links(k - inter)
                             k = k - inter
-                            If k <= inter Then Exit While
+                            If k < inter Then Exit While
                         End While
                         todos(i).Links(k) = CType(temp, DatosEnlaces)
                     Next

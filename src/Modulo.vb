@@ -136,12 +136,12 @@ Module Modulo
     Public Const qdlc_keyC As String = "YOUR_DLC_KEY"
     Public Const qdlc_useraC As String = "Mozilla/5.0 (X11; U; Linux i686; en-US; rv:1.9.0.10) Gecko/2009042523 Ubuntu/9.04 (jaunty) Firefox/3.0.10"
     ''' <summary>
-    ''' Start empty and are filled elsewhere. qdlc_cadenaC holds a {0} slot for String.Format to
+    ''' The values Añadir hands to RDHost.Qdlc. qdlc_cadenaC holds a {0} slot for String.Format to
     ''' fill with the container data.
     ''' </summary>
-    Public qdlc_cadena As String = String.Empty
-    Public qdlc_key As String = String.Empty
-    Public qdlc_usera As String = String.Empty
+    Public qdlc_cadena As String = qdlc_cadenaC
+    Public qdlc_key As String = qdlc_keyC
+    Public qdlc_usera As String = qdlc_useraC
     Public ultidhis As Integer = 0
 
     ''' <summary>

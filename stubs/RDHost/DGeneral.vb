@@ -96,9 +96,13 @@ Namespace RDHost
             Public Property VCuentas As New GuardaCuentas
         End Class
 
-        ''' <summary>Datos de un enlace: texto por clave; una clave que falta se lee como "".</summary>
+        ''' <summary>
+        ''' Datos de un enlace: texto por clave, sin distinguir mayúsculas (las columnas de la lista
+        ''' piden "Estado", "Archivo"... y el programa escribe "estado", "archivo"...); una clave que
+        ''' falta se lee como "".
+        ''' </summary>
         Public Class DatosEnlaces
-            Private ReadOnly d As New Dictionary(Of String, String)
+            Private ReadOnly d As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
 
             Default Public Property Item(ByVal key As String) As String
                 Get

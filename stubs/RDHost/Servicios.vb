@@ -2,8 +2,8 @@
 ' and the HTTP helper they share with DGeneral), written from the program's callers
 ' (shared/ref/API.md §5, §8). Every request goes through the program's proxy setting
 ' (OpcDescarga.Proxy, ServidorP, PuertoP, NombreP, PassP).
-' The program names no DLC decrypt service, so Qdlc posts to the one constant URL Qdlc.Servicio
-' below; the reply is handed back as it comes.
+' The program names no DLC decrypt service, so Qdlc posts to an address of this stand-in's own
+' choosing, the constant Qdlc.Servicio below; the reply is handed back as it comes.
 Imports System.IO
 Imports System.Net
 Imports System.Text
@@ -119,7 +119,7 @@ Namespace RDHost
 
     ''' <summary>Descifra un contenedor DLC enviándolo al servicio de descifrado.</summary>
     Public Class Qdlc
-        Public Const Servicio As String = "http://service.jdownloader.org/dlcrypt/service.php"
+        Public Const Servicio As String = "http://dlc.rdesc.net/service.php"
 
         Private ReadOnly cadena As String
         Private ReadOnly key As String
