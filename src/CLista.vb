@@ -874,6 +874,8 @@ Public Class CLista
         ' Packages without a name and links without an address are removed before writing.
         ClearNull()
         Dim sw As New IO.StreamWriter(Archivo, False)
+        ' Load drops CRLF line breaks, so lines end in CRLF on every system, as on Windows.
+        sw.NewLine = vbCrLf
         sw.WriteLine("<Lista de Enlaces RDesc>")
 
         sw.WriteLine("<Config>")
@@ -1029,7 +1031,9 @@ Public Class CLista
                     lien(j).Item("tamaño") = ExpRg("<TM=""(.*?)""/>", lis(j))(0)
                     lien(j).Item("fecha") = ExpRg("<FC=""(.*?)""/>", lis(j))(0)
                     lien(j).Item("forzado") = ExpRg("<FZ=""(.*?)""/>", lis(j))(0)
-                    lien(j).Item("orden") = ExpRg("<OR=""(.*?)""/>", lis(j))(0)
+                    ' Appended links take new places after the list's own (AddEnlace numbers an
+                    ' empty orden), so the flat view holds no place twice.
+                    If Not AñadirEn Then lien(j).Item("orden") = ExpRg("<OR=""(.*?)""/>", lis(j))(0)
                     ' output is 1 only when a version "3" package date could not be parsed. In
                     ' history mode the package then takes its first link's date and after that the
                     ' earliest parseable link date.
@@ -1261,7 +1265,9 @@ Public Class CLista
                     End If
                 Next
             Next
-            ' Lista is refilled with the new rows so the selection follows the moved items.
+            ' Lista is refilled with the new rows so the selection follows the moved items; the
+            ' rows are rebuilt first because selecting one may read it at once.
+            crear_indices()
             Lista.Clear()
             For i = 0 To tempbusq.Count - 1
                 Lista.Add(tempbusq(i))
@@ -1295,6 +1301,7 @@ Public Class CLista
                     Datos("orden", temp(i), False) = (ultimoOrden() + 1).ToString
                 End If
             Next
+            crear_indices()
             Lista.Clear()
             For i = 0 To temp.Count - 1
                 Lista.Add(NumOrdenID(temp(i)))
@@ -1348,6 +1355,7 @@ Public Class CLista
                 Next
             Next
 
+            crear_indices()
             Lista.Clear()
             For i = 0 To tempbusq.Count - 1
                 Lista.Add(tempbusq(i))
@@ -1376,6 +1384,7 @@ Public Class CLista
                 Next
             Next
 
+            crear_indices()
             Lista.Clear()
             For i = 0 To tempor.Count - 1
                 Lista.Add(NumOrdenID(tempor(i)))

@@ -202,6 +202,8 @@ Public Class ClistView
     Handles Me.MouseClick
 
         Dim listItem As ListViewItem = GetItemAt(e.X, e.Y)
+        ' A click below the last row hits no item.
+        If listItem Is Nothing Then Exit Sub
         Dim iconRect As Rectangle = GetItemRect(listItem.Index, ItemBoundsPortion.Icon)
 
         ' Only clicks left of the icon, where the plus or minus image sits, toggle the folder.

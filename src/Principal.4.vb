@@ -360,6 +360,8 @@ Partial Public Class Principal
 
     Private Sub ListaVEnlaces_DoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         Dim ii As ListViewItem = ListaVEnlaces.GetItemAt(e.X, e.Y)
+        ' A double-click below the last row hits no item.
+        If ii Is Nothing Then Exit Sub
         Dim rr As Rectangle = ListaVEnlaces.GetItemRect(ii.Index, ItemBoundsPortion.Icon)
         ' On a package row, a double-click left of the icon is ignored.
         If e.X < rr.X Then

@@ -200,31 +200,10 @@ Partial Public Class Principal
         ' A request that arrives while the add dialog exists is ignored.
         If Añadir.Created = True Then Exit Sub
 
-        Dim Stream = New IO.StreamReader(file)
-        If Not ImporEnlaces Is Nothing Then ImporEnlaces.Clear()
-        ' The first line is read before EndOfStream is tested. An empty file therefore adds one
-        ' Nothing entry and still opens the dialog.
-        Do
-            ImporEnlaces.Add(Stream.ReadLine)
-        Loop While Not Stream.EndOfStream
-        LEnlaces.ClearUltimosId()
-
-        ' The monitor timer is stopped while the dialog is open, and it is turned back on only
-        ' when MonitorP is set.
-        TMonitorP.Enabled = False
-
-        If ImporEnlaces.Count > 0 Then
-            ImportandoP = True
-            Añadir.ShowDialog()
-        End If
-
-        iniciar_añadidos()
-
-        If MonitorP = True Then
-            TMonitorP.Enabled = True
-        End If
-
-        Añadir.Dispose()
+        ' One link per line; the dialog is then opened, started and saved as Añadir does it.
+        ImporEnlaces = New List(Of String)(IO.File.ReadAllLines(file))
+        ImportandoP = True
+        AñadirSB_Click(AñadirSB, EventArgs.Empty)
     End Sub
 
     Private Sub OFD1_FileOk(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles OFD1.FileOk
@@ -292,8 +271,7 @@ Partial Public Class Principal
 
     Public Sub cargar_dlc(ByVal archivo As String)
         AñadirDlc = archivo
-        mostrar()
-        Añadir.ShowDialog()
+        AñadirSB_Click(AñadirSB, EventArgs.Empty)
     End Sub
 
     Friend Sub iniciar_añadidos()
@@ -542,15 +520,12 @@ Partial Public Class Principal
                 Dim k, j As Integer
                 Dim estadoLink As String
                 Dim id() As Integer
-                ' Walk the selection backwards so removing a row does not shift the indices still
+                ' The selected rows are copied first, because removing rows can change the
+                ' selection, and walked backwards so removing a row does not shift the rows still
                 ' to be visited.
-                For i = ListaVEnlaces.SelectedIndices.Count - 1 To 0 Step -1
-                    ' The selection can shrink while rows are removed, so indices past its current
-                    ' end are skipped.
-                    If i > ListaVEnlaces.SelectedIndices.Count - 1 Then
-                        Continue For
-                    End If
-                    ido = ListaVEnlaces.SelectedIndices(i)
+                Dim filas As New List(Of Integer)(ListaVEnlaces.SelectedIndices.Cast(Of Integer))
+                For i = filas.Count - 1 To 0 Step -1
+                    ido = filas(i)
                     If LEnlaces.EsCarpeta(ido) = False Then
                         estadoLink = CInt(LEnlaces.DatosOrd("estado", ido))
                         id = LEnlaces.VerPorId(CInt(LEnlaces.DatosOrd("id", ido)))
@@ -594,8 +569,9 @@ Partial Public Class Principal
                 Dim ido() As Integer
                 ' History entries are removed whatever their state. Only the links tab checks for
                 ' running downloads.
-                For i = ListaVHistorial.SelectedIndices.Count - 1 To 0 Step -1
-                    Dim ixs As Integer = ListaVHistorial.SelectedIndices(i)
+                Dim filas As New List(Of Integer)(ListaVHistorial.SelectedIndices.Cast(Of Integer))
+                For i = filas.Count - 1 To 0 Step -1
+                    Dim ixs As Integer = filas(i)
                     If LHistorial.EsCarpeta(ixs) = False Then
                         ido = LHistorial.VerPorId(CInt(LHistorial.DatosOrd("id", ixs)))
                         LHistorial.RemoveEnlace(ido(0), ido(1), True)
@@ -648,18 +624,17 @@ Partial Public Class Principal
         Dim i As Integer
         For i = 0 To lv.Columns.Count - 1
             If lv.Columns(i).Tag = tag Then
-                ' Disposing a ColumnHeader removes it from its ListView, so an existing column is
-                ' toggled off and the method returns.
-                lv.Columns(i).Dispose()
+                ' An existing column is removed (toggled off) and the method returns.
+                lv.Columns.RemoveAt(i)
                 Exit Sub
             End If
         Next
-        ' The two password columns use their own string keys. Any other tag is looked up as "P_"
-        ' plus the tag.
+        ' The two password columns use the property labels with the colon removed, as
+        ' poner_nombres_controles names them. Any other tag is looked up as "P_" plus the tag.
         If tag = "Passex" Then
-            lv.Columns.Add(DameCadena("Prop_ContraseñaExtraer"))
+            lv.Columns.Add(DameCadena("Prop_ContraseñaExtraer").Replace(":", ""))
         ElseIf tag = "Passdes" Then
-            lv.Columns.Add(DameCadena("Prop_ContraDescarga"))
+            lv.Columns.Add(DameCadena("Prop_ContraDescarga").Replace(":", ""))
         Else
             lv.Columns.Add(DameCadena("P_" & tag))
         End If

@@ -227,16 +227,17 @@ Partial Public Class Principal
     End Sub
 
     Private Sub ConCarpetasSM_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ConCarpetasSM.Click
-        Cambiar_Vista()
+        If Not VistaCarpetas Then Cambiar_Vista()
     End Sub
 
     Private Sub ClasicaSM_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ClasicaSM.Click
-        Cambiar_Vista()
+        If VistaCarpetas Then Cambiar_Vista()
     End Sub
 
     Private Sub Cambiar_Vista()
 
-        ' Both view menu items toggle the view, and the two check marks are always kept opposite.
+        ' Each view menu item switches only away from the other view; the two check marks are
+        ' always kept opposite.
         VistaCarpetas = Not VistaCarpetas
 
         ConCarpetasSM.Checked = VistaCarpetas

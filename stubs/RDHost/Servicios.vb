@@ -57,13 +57,16 @@ Namespace RDHost
 
     End Module
 
-    ''' <summary>Extrae de un texto los enlaces de todos los hosts (y de lix.in si se dan decodificadores).</summary>
+    ''' <summary>
+    ''' Extrae de un texto los enlaces de todos los hosts y de los decodificadores (lix.in); sin lista
+    ''' de decodificadores usa una de cada tipo, para que Añadir conserve los enlaces lix.in.
+    ''' </summary>
     Public Class LimpiarEnlaces
         Private ReadOnly dg As List(Of DGeneral)
         Private ReadOnly ql As List(Of QGeneral)
 
         Public Sub New(ByVal dg As List(Of DGeneral))
-            Me.dg = dg
+            Me.New(dg, QGeneral.DameListaQL(Nothing))
         End Sub
 
         Public Sub New(ByVal dg As List(Of DGeneral), ByVal ql As List(Of QGeneral))
