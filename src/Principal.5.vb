@@ -248,7 +248,8 @@ Partial Public Class Principal
         TMonitorP.Enabled = False
 
         LEnlaces.Load(archivo, CBool(IIf(Confirmacion = Windows.Forms.DialogResult.Yes, True, False)))
-        ' If validation fails, only the links just added are removed and the earlier list is kept.
+        ' If validation fails, the links just added are removed again: after Yes the earlier list is
+        ' as it was, after No (replace) the list is left empty.
         If Validar_Lista(LEnlaces.TodosEnlaces, LEnlaces.TodosPath) = False Then
             Dim j As Integer
             For j = 0 To LEnlaces.UltimosId.Count - 1
@@ -267,9 +268,13 @@ Partial Public Class Principal
             Añadir.Dispose()
         End If
 
+        ' The tab and status texts show the new counts.
+        actualizar_interface()
     End Sub
 
     Public Sub cargar_dlc(ByVal archivo As String)
+        ' A container that arrives while the add dialog is open is ignored, as in importar.
+        If Añadir.Created = True Then Exit Sub
         AñadirDlc = archivo
         AñadirSB_Click(AñadirSB, EventArgs.Empty)
     End Sub

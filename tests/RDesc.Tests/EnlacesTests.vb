@@ -250,11 +250,17 @@ Public Class EnlacesTests
             LHistorial.AddEnlace(0, d)
             p.TabControl1.SelectedIndex = 1
             p.ListaVHistorial.SelectedIndices.Add(LHistorial.NumOrdenPE(0, 0))
-            Dim caja As String = Nothing
-            Responder(DialogResult.Cancel, Sub(f) caja = CType(f, Añadir).EnlacesTB.Text)
+            Dim caja As String = Nothing, pendiente As String = Nothing
+            Responder(DialogResult.Cancel, Sub(f)
+                                               caja = CType(f, Añadir).EnlacesTB.Text
+                                               ' Otro contenedor mientras el dialogo esta abierto se ignora.
+                                               p.cargar_dlc(IO.Path.Combine(carpeta, "lista.dlc"))
+                                               pendiente = AñadirDlc
+                                           End Sub)
             p.dlcTSM2.PerformClick()
             p.TabControl1.SelectedIndex = 0
             Assert.Equal("http://rapidshare.com/files/10/m.rar" & vbCrLf & "http://hotfile.com/dl/11/n.rar", caja)
+            Assert.Equal("", pendiente)
             Dim pet As String = s.Peticiones.Single
             Assert.StartsWith("POST http://dlc.rdesc.net/service.php ", pet)
             Assert.EndsWith(vbLf & "destType=jdtc5&b=xmas&p=2009&srcType=dlc&data=QUJD%2B%2F%3D&v=9.579&key=YOUR_DLC_KEY", pet)
@@ -365,6 +371,7 @@ Public Class EnlacesTests
         LEnlaces.ClearAll()
         p.importar(archivo)
         Assert.Equal(3, LEnlaces.CountAllEnlaces)
+        Assert.Equal("Descargas (3)", p.TabPage1.Text)
         Dim textos As New List(Of String)
         Contestar(Sub(m) textos.Add(Texto(m)), DialogResult.Yes)
         p.importar(archivo)
@@ -494,29 +501,31 @@ Public Class EnlacesTests
 
     <Fact>
     Sub OrdenarPorUnaColumnaEnLasDosVistas()
+        ' Quince filas al reves: con menos, el paso de la ordenacion que fallaba no se nota.
+        Dim alReves As String() = Enumerable.Range(0, 15).Reverse.Select(Function(i) i.ToString("00")).ToArray
+        Dim v As ClistView = p.ListaVEnlaces
         For Each carpetas As Boolean In {False, True}
             LEnlaces.ClearAll()
             Vista(carpetas)
-            For Each n As String In {"zeta", "ye", "equis"}
-                LEnlaces.AddPaquete(n, carpeta & "\")
+            For Each n As String In alReves
+                LEnlaces.AddPaquete("p" & n, carpeta & "")
             Next
-            For Each n As String In {"c", "b", "a", "d"}
+            For Each n As String In alReves
                 Dim d As DatosEnlaces = Enlace("http://netload.in/" & n)
                 d.Item("archivo") = n & ".rar"
                 LEnlaces.AddEnlace(0, d)
             Next
-            Dim v As ClistView = p.ListaVEnlaces
             v.SinOrden()
             Dim archivo As Integer = v.Columns.Cast(Of ColumnHeader).First(Function(c) CStr(c.Tag) = "Archivo").Index
-            Pulsar(v, "ColumnClick", New ColumnClickEventArgs(archivo))
-            Pulsar(v, "ColumnClick", New ColumnClickEventArgs(archivo))
-            Assert.Equal({"a.rar", "b.rar", "c.rar", "d.rar"}, Filas("archivo").Where(Function(f) Not f.StartsWith("[")))
-            Pulsar(v, "ColumnClick", New ColumnClickEventArgs(archivo))
-            Assert.Equal({"d.rar", "c.rar", "b.rar", "a.rar"}, Filas("archivo").Where(Function(f) Not f.StartsWith("[")))
+            For Each descendente As Boolean In {True, False, True}
+                Pulsar(v, "ColumnClick", New ColumnClickEventArgs(archivo))
+                Dim esperado As IEnumerable(Of String) = alReves.Select(Function(n) n & ".rar")
+                Assert.Equal(If(descendente, esperado, esperado.Reverse), Filas("archivo").Where(Function(f) Not f.StartsWith("[")))
+            Next
         Next
-        Pulsar(p.ListaVEnlaces, "ColumnClick", New ColumnClickEventArgs(0))
-        Pulsar(p.ListaVEnlaces, "ColumnClick", New ColumnClickEventArgs(0))
-        Assert.Equal({"equis", "ye", "zeta"}, {LEnlaces.Nombre(0), LEnlaces.Nombre(1), LEnlaces.Nombre(2)})
+        Pulsar(v, "ColumnClick", New ColumnClickEventArgs(0))
+        Pulsar(v, "ColumnClick", New ColumnClickEventArgs(0))
+        Assert.Equal(alReves.Reverse.Select(Function(n) "p" & n), Enumerable.Range(0, 15).Select(Function(i) LEnlaces.Nombre(i)))
     End Sub
 
     <Fact>
