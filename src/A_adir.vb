@@ -37,6 +37,8 @@ Public Class Añadir
         NumeroCarpeta += 1
         If ImportandoP And ImporNombPaq <> "" Then
             Me.ComboBox1.Text = ImporNombPaq
+            ' Used once, so a later import without a name does not take this one.
+            ImporNombPaq = ""
         Else
             ' The tick count gives each opening a distinct default package name.
             Me.ComboBox1.Text = My.Computer.Clock.LocalTime.Ticks

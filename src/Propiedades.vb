@@ -76,17 +76,18 @@ Public Class Propiedades
                 MNL1(c).Location = New Point(2, 2) : MyNewE(c).Location = New Point(2, MNL1(c).Height + 3) : MNL2(c).Location = New Point(2, MyNewE(c).Location.Y + MyNewE(c).Height + 2) : MyNewC(c).Location = New Point(2, MNL2(c).Location.Y + MNL2(c).Height + 1) : MNL3(c).Location = New Point(2, MyNewC(c).Location.Y + MyNewC(c).Height + 2) : MyNewTx(c).Location = New Point(2, MNL3(c).Location.Y + MNL3(c).Height + 1)
                 MNL4(c).Location = New Point(2, MyNewTx(c).Location.Y + MyNewTx(c).Height + 2) : MNCB(c).Location = New Point(220, MNL4(c).Location.Y) : MNTB(c).Location = New Point(2, MNL4(c).Location.Y + MNL4(c).Height + 2) : MNL5(c).Location = New Point(2, MNTB(c).Location.Y + MNTB(c).Height + 2) : MNTB2(c).Location = New Point(2, MNL5(c).Location.Y + MNL5(c).Height + 2)
             Else
-                MNL1(c).Location = New Point(2, MNTB(c - 1).Location.Y + MNTB(c - 1).Height + 24) : MyNewE(c).Location = New Point(2, MNL1(c).Location.Y + MNL1(c).Height + 1) : MNL2(c).Location = New Point(2, MyNewE(c).Location.Y + MyNewE(c).Height + 2) : MyNewC(c).Location = New Point(2, MNL2(c).Location.Y + MNL2(c).Height + 1) : MNL3(c).Location = New Point(2, MyNewC(c).Location.Y + MyNewC(c).Height + 2) : MyNewTx(c).Location = New Point(2, MNL3(c).Location.Y + MNL3(c).Height + 1)
+                MNL1(c).Location = New Point(2, MNTB2(c - 1).Location.Y + MNTB2(c - 1).Height + 24) : MyNewE(c).Location = New Point(2, MNL1(c).Location.Y + MNL1(c).Height + 1) : MNL2(c).Location = New Point(2, MyNewE(c).Location.Y + MyNewE(c).Height + 2) : MyNewC(c).Location = New Point(2, MNL2(c).Location.Y + MNL2(c).Height + 1) : MNL3(c).Location = New Point(2, MyNewC(c).Location.Y + MyNewC(c).Height + 2) : MyNewTx(c).Location = New Point(2, MNL3(c).Location.Y + MNL3(c).Height + 1)
                 MNL4(c).Location = New Point(2, MyNewTx(c).Location.Y + MyNewTx(c).Height + 2) : MNCB(c).Location = New Point(220, MNL4(c).Location.Y) : MNTB(c).Location = New Point(2, MNL4(c).Location.Y + MNL4(c).Height + 2) : MNL5(c).Location = New Point(2, MNTB(c).Location.Y + MNTB(c).Height + 2) : MNTB2(c).Location = New Point(2, MNL5(c).Location.Y + MNL5(c).Height + 2)
             End If
-            ' Each block adds 203 px (the ten listed heights of 189 plus 14). MNL4 is not counted
-            ' because it shares a row with MNCB.
-            AlturaTot = AlturaTot + MNL1(c).Height + MyNewE(c).Height + MNL2(c).Height + MyNewC(c).Height + MNL3(c).Height + MyNewTx(c).Height + MNCB(c).Height + MNTB(c).Height + MNL5(c).Height + MNTB2(c).Height + 14
+            ' Each block adds 209 px (the ten listed heights of 189 plus 20: 17 px of gaps and 3 px
+            ' below the last box, so one block needs no scroll bar). MNL4 is not counted because it
+            ' shares a row with MNCB.
+            AlturaTot = AlturaTot + MNL1(c).Height + MyNewE(c).Height + MNL2(c).Height + MyNewC(c).Height + MNL3(c).Height + MyNewTx(c).Height + MNCB(c).Height + MNTB(c).Height + MNL5(c).Height + MNTB2(c).Height + 20
         Next
-        ' Adds 24 px for each gap between blocks. For example, two blocks give 203 * 2 + 24 = 430.
+        ' Adds 24 px for each gap between blocks. For example, two blocks give 209 * 2 + 24 = 442.
         AlturaTot = AlturaTot + ((MNL1.Length - 1) * 24)
-        ' Above 308 px the panel is capped at 308 and widened to 425. For example, 430 becomes
-        ' 308; a single block of 203 keeps its height at width 400.
+        ' Above 308 px the panel is capped at 308 and widened to 425. For example, 442 becomes
+        ' 308; a single block of 209 keeps its height at width 400.
         If AlturaTot > 308 Then
             Me.Panel2.Height = 308 : Me.Panel2.Width = 425
         Else

@@ -358,6 +358,7 @@ Public Class EnlacesTests
         Responder(DialogResult.Yes, aceptar)
         p.importar(archivo)
         Assert.Equal({"uno", "dos"}, nombres)
+        Assert.Equal("", ImporNombPaq)
         Assert.Equal(2, LEnlaces.CountPaquetes)
         Assert.Equal({"uno", "dos"}, {LEnlaces.Nombre(0), LEnlaces.Nombre(1)})
         Assert.Equal(3, LEnlaces.CountAllEnlaces)
@@ -569,12 +570,14 @@ Public Class EnlacesTests
         LHistorial.AddEnlace(0, Enlace("http://hotfile.com/dl/22/z.rar", 41))
         Dim v As ClistView = p.ListaVEnlaces
         Dim fila As Integer = LEnlaces.NumOrdenPE(0, -1)
-        Seleccionar(v, fila)
+        Seleccionar(v, fila, LEnlaces.NumOrdenPE(1, -1))
         Dim r As Rectangle = v.GetItemRect(fila)
-        Dim dentro As Boolean
+        Dim dentro, separados As Boolean
         Responder(DialogResult.OK, Sub(f)
                                        Dim c As Control.ControlCollection = CType(f, Propiedades).Panel2.Controls
                                        dentro = CType(f, Propiedades).Button3.Bottom <= f.ClientSize.Height
+                                       ' Once controles por paquete: el segundo empieza bajo la ultima caja del primero.
+                                       separados = c(11).Top > c(10).Bottom AndAlso c(12).Text = "dos"
                                        c(1).Text = "renombrado"
                                        c(5).Text = "nota"
                                        CType(c(6), CheckBox).Checked = False
@@ -583,9 +586,10 @@ Public Class EnlacesTests
                                    End Sub)
         Pulsar(v, "MouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, r.X + 40, r.Y + 3, 0))
         Assert.True(dentro)
+        Assert.True(separados)
         Assert.Equal({"renombrado", "nota", "False", "clave"}, {LEnlaces.Nombre(0), LEnlaces.Comentario(0), LEnlaces.Extraer(0).ToString, LEnlaces.PassEx(0)})
         Assert.Equal({"renombrado", "nota", "False", "clave"}, {LHistorial.Nombre(0), LHistorial.Comentario(0), LHistorial.Extraer(0).ToString, LHistorial.PassEx(0)})
-        Assert.Equal(carpeta & "\uno\", DirecAnter(0))
+        Assert.Equal({carpeta & "\dos\", carpeta & "\uno\"}, DirecAnter.Take(2))
 
         ' Un clic o un doble clic fuera de las filas no hace nada.
         Pulsar(v, "MouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, v.ClientSize.Height - 5, 0))
