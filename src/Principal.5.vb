@@ -200,7 +200,7 @@ Partial Public Class Principal
         ' A request that arrives while the add dialog exists is ignored.
         If Añadir.Created = True Then Exit Sub
 
-        ' One link per line; the dialog is then opened, started and saved as Añadir does it.
+        ' One link per line; the dialog then opens, starts and saves as the Añadir menu item does.
         ImporEnlaces = New List(Of String)(IO.File.ReadAllLines(file))
         ImportandoP = True
         AñadirSB_Click(AñadirSB, EventArgs.Empty)

@@ -123,8 +123,8 @@ Public Class EnlacesTests
         Assert.Contains("ya se descargó antes", textos(1))
         Assert.Equal(2, LEnlaces.CountPaquetes)
         Assert.Equal("nuevo", LEnlaces.Nombre(0))
-        Assert.Equal({"http://netload.in/e.rar", "http://hotfile.com/dl/4/d.rar", "http://rapidshare.com/files/2/b.rar"},
-                     Enumerable.Range(0, 3).Select(Function(i) LEnlaces("enlace", 0, i)).Reverse.ToArray)
+        Assert.Equal({"http://rapidshare.com/files/2/b.rar", "http://hotfile.com/dl/4/d.rar", "http://netload.in/e.rar"},
+                     Enumerable.Range(0, 3).Select(Function(i) LEnlaces("enlace", 0, i)))
         ' Lo que se vuelve a añadir sale del historial; lo que no, se queda.
         Assert.Equal(1, LHistorial.CountAllEnlaces)
         Assert.Equal("http://hotfile.com/dl/3/c.rar", LHistorial("enlace", 0, 0))
