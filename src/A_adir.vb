@@ -7,6 +7,9 @@ Public Class Añadir
     Public PathInicial As String
 
     Private Sub Añadir_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' The buttons are placed again here: the Resize at construction runs before the form is
+        ' scaled, which leaves Cancelar partly outside the form.
+        Añadir_Resize(Me, EventArgs.Empty)
         Dim espacio As Rectangle = Screen.PrimaryScreen.WorkingArea
         If espacio.Height < Me.Height Then
             Me.Height = Screen.PrimaryScreen.WorkingArea.Height - 20
@@ -34,6 +37,8 @@ Public Class Añadir
         NumeroCarpeta += 1
         If ImportandoP And ImporNombPaq <> "" Then
             Me.ComboBox1.Text = ImporNombPaq
+            ' Used once, so a later import without a name does not take this one.
+            ImporNombPaq = ""
         Else
             ' The tick count gives each opening a distinct default package name.
             Me.ComboBox1.Text = My.Computer.Clock.LocalTime.Ticks

@@ -2,8 +2,8 @@
 ' and the HTTP helper they share with DGeneral), written from the program's callers
 ' (shared/ref/API.md §5, §8). Every request goes through the program's proxy setting
 ' (OpcDescarga.Proxy, ServidorP, PuertoP, NombreP, PassP).
-' The program names no DLC decrypt service, so Qdlc posts to the one constant URL Qdlc.Servicio
-' below; the reply is handed back as it comes.
+' The program names no DLC decrypt service, so Qdlc posts to an address of this stand-in's own
+' choosing, the constant Qdlc.Servicio below; the reply is handed back as it comes.
 Imports System.IO
 Imports System.Net
 Imports System.Text
@@ -57,13 +57,16 @@ Namespace RDHost
 
     End Module
 
-    ''' <summary>Extrae de un texto los enlaces de todos los hosts (y de lix.in si se dan decodificadores).</summary>
+    ''' <summary>
+    ''' Extrae de un texto los enlaces de todos los hosts y de los decodificadores (lix.in); sin lista
+    ''' de decodificadores usa una de cada tipo, para que Añadir conserve los enlaces lix.in.
+    ''' </summary>
     Public Class LimpiarEnlaces
         Private ReadOnly dg As List(Of DGeneral)
         Private ReadOnly ql As List(Of QGeneral)
 
         Public Sub New(ByVal dg As List(Of DGeneral))
-            Me.dg = dg
+            Me.New(dg, QGeneral.DameListaQL(Nothing))
         End Sub
 
         Public Sub New(ByVal dg As List(Of DGeneral), ByVal ql As List(Of QGeneral))
@@ -119,7 +122,7 @@ Namespace RDHost
 
     ''' <summary>Descifra un contenedor DLC enviándolo al servicio de descifrado.</summary>
     Public Class Qdlc
-        Public Const Servicio As String = "http://service.jdownloader.org/dlcrypt/service.php"
+        Public Const Servicio As String = "http://dlc.rdesc.net/service.php"
 
         Private ReadOnly cadena As String
         Private ReadOnly key As String
