@@ -249,10 +249,17 @@ Partial Public Class Principal
 
         TMonitorP.Enabled = False
 
+        ' Before a replace the list is written to its file, so a list that fails validation can
+        ' be read back.
+        If Confirmacion = Windows.Forms.DialogResult.No Then LEnlaces.SaveSinBak()
         LEnlaces.Load(archivo, CBool(IIf(Confirmacion = Windows.Forms.DialogResult.Yes, True, False)))
-        ' If validation fails, the links just added are removed again: after Yes the earlier list is
-        ' as it was, after No (replace) the list is left empty.
+        ' If validation fails, the links just added are removed again, or after No (replace) the
+        ' earlier list is read back, so either way the list is as it was.
         If Validar_Lista(LEnlaces.TodosEnlaces, LEnlaces.TodosPath) = False Then
+            If Confirmacion = Windows.Forms.DialogResult.No Then
+                LEnlaces.Load()
+                LEnlaces.ClearUltimosId()
+            End If
             Dim j As Integer
             For j = 0 To LEnlaces.UltimosId.Count - 1
                 LEnlaces.RemoveEnlace(LEnlaces.UltimosId(j))

@@ -67,6 +67,7 @@ Public Class DescargasTests
         d("enlace") = enlace
         d("archivo") = archivo
         d("estado") = "41"
+        d("tamaño") = "5"
         Return d
     End Function
 

@@ -403,6 +403,11 @@ Public Class EnlacesTests
         Assert.Equal("La lista contiene enlaces o carpetas de destino no válidos y no se ha podido cargar.", textos(1))
         Assert.Equal(1, LEnlaces.CountPaquetes)
         Assert.Equal("http://hotfile.com/dl/18/v.rar", LEnlaces("enlace", 0, 0))
+        ' Reemplazar con una lista no valida deja la que habia.
+        Contestar(Nothing, DialogResult.No, DialogResult.OK)
+        p.importar(archivo)
+        Assert.Equal(1, LEnlaces.CountAllEnlaces)
+        Assert.Equal("http://hotfile.com/dl/18/v.rar", LEnlaces("enlace", 0, 0))
     End Sub
 
     <Fact>

@@ -344,6 +344,7 @@ Public Class EventosTests
         d = New DatosEnlaces
         d("enlace") = "http://rapidshare.com/files/3/hecho.bin"
         d("estado") = "41"
+        d("tamaño") = "1024"
         LHistorial.AddEnlace(0, d)
         p.ListaVEnlaces.Refrescar()
         p.ListaVHistorial.Refrescar()
