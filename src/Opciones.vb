@@ -580,35 +580,4 @@ Partial Public Class Opciones
         PictureBox3.BackColor = Drawing.Color.FromArgb(&HFFFFFFFF)
     End Sub
 
-    ' Per-host boxes built in Load: ignore flags in Panel2 and parallel limits in Panel3.
-    Private listaCB As New List(Of CheckBox)
-    Private listaTB As New List(Of TextBox)
-    Private antmax As New List(Of Integer)
-    ' Global parallel limit when the form was loaded, compared on Accept.
-    Private antmaxdespparal As Integer
-
-    ''' <summary>
-    ''' Shows in PreviaLA how the info box will look, drawn as CuadroInfo draws it: one sample
-    ''' download with the checked items, then the total speed and the queue, in the two chosen
-    ''' colours, with the 3D border or none.
-    ''' </summary>
-    Private Sub actualizar_previa_cuadroinfo()
-        Dim lineas As New List(Of String)
-        Dim partes As New List(Of String)
-        If CheckBox35.Checked Then partes.Add("rapid")
-        If CheckBox36.Checked Then partes.Add("45" & DameCadena("DG_PCCompletado"))
-        If CheckBox37.Checked Then partes.Add("85 KB/s")
-        If partes.Count > 0 Then lineas.Add(String.Join(" - ", partes.ToArray))
-        If CheckBox38.Checked Then lineas.Add(String.Format(DameCadena("Modulo_VelocidadKB"), 85))
-        If CheckBox39.Checked Then lineas.Add(DameCadena("EnCola") & ": 3")
-        PreviaLA.Text = String.Join(vbCrLf, lineas.ToArray)
-        PreviaLA.BackColor = PictureBox2.BackColor
-        PreviaLA.ForeColor = PictureBox3.BackColor
-        If CheckBox40.Checked Then
-            PreviaLA.BorderStyle = BorderStyle.Fixed3D
-        Else
-            PreviaLA.BorderStyle = BorderStyle.None
-        End If
-    End Sub
-
 End Class
