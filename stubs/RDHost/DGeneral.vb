@@ -2,11 +2,6 @@
 ' from the program's callers (see shared/ref/API.md §1, §3, §4, §6 and DECISIONS.md §3, §4).
 ' The download itself is a plain HTTP GET through the program's proxy setting; nothing a remote
 ' host alone decides (captchas, waiting times, premium limits) is imitated.
-Imports System.IO
-Imports System.Net
-Imports System.Text
-Imports System.Text.RegularExpressions
-Imports System.Threading
 
 Namespace RDHost
 

@@ -1,11 +1,6 @@
 ' Stand-in for the outside ActuRDHost assembly (class ActuRDHost.Decompressor, an unrar-style
 ' API), written from the program's callers (shared/ref/API.md §8; Minis.vb, Principal.6/7.vb).
 ' The work is handed on to SharpCompress (DECISIONS.md §4).
-Imports System.IO
-Imports System.Text.RegularExpressions
-Imports SharpCompress.Archives.Rar
-Imports SharpCompress.Readers
-Imports SharpCompress.Readers.Rar
 
 Namespace ActuRDHost
 
@@ -29,7 +24,7 @@ Namespace ActuRDHost
         ''' <summary>Tras escribir cada entrada.</summary>
         Public Event OnUnpack(ByVal entry As RAREntry)
 
-        Private ReadOnly opciones As ReaderOptions
+        Private ReadOnly opciones As SharpCompress.Readers.ReaderOptions
         ''' <summary>Ruta de cada volumen del juego, existan o no (un volumen que falta al final también figura).</summary>
         Public ReadOnly Property Volumenes As New List(Of String)
         ''' <summary>Suma de los tamaños descomprimidos de las entradas.</summary>
@@ -40,7 +35,7 @@ Namespace ActuRDHost
         End Sub
 
         Public Sub New(ByVal archivo As String, ByVal password As String)
-            opciones = New ReaderOptions With {.Password = If(password = "", Nothing, password)}
+            opciones = New SharpCompress.Readers.ReaderOptions With {.Password = If(password = "", Nothing, password)}
             ' Volúmenes consecutivos presentes, a partir del primero.
             Dim i As Integer = 0
             Do

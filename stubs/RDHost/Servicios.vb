@@ -4,10 +4,6 @@
 ' (OpcDescarga.Proxy, ServidorP, PuertoP, NombreP, PassP).
 ' The program names no DLC decrypt service, so Qdlc posts to an address of this stand-in's own
 ' choosing, the constant Qdlc.Servicio below; the reply is handed back as it comes.
-Imports System.IO
-Imports System.Net
-Imports System.Text
-Imports System.Text.RegularExpressions
 
 Namespace RDHost
 

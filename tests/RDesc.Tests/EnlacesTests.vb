@@ -1,4 +1,3 @@
-Imports System.Reflection
 
 ''' <summary>
 ''' Enlaces que entran y salen de la cola: el dialogo Añadir, paginas web, lix.in, DLC, FlashGot,

@@ -1,4 +1,3 @@
-Imports System.Reflection
 
 ''' <summary>
 ''' Opciones (J40), arrancar con Windows y el menu Idioma (J41).

@@ -1,5 +1,3 @@
-Imports System.Net
-Imports System.Net.Sockets
 
 ''' <summary>
 ''' Servidor HTTP de prueba en 127.0.0.1. El programa llega a el por su ajuste de proxy, asi que
