@@ -19,7 +19,7 @@ Partial Public Class Principal
 
 
     Public ExtraerLV As New MiListViewDB
-    Friend TPcomprobar As New frmComprobar
+    Friend TPcomprobar As frmComprobar
     Private tiexp As Long = 0
 
     Public Sub New()

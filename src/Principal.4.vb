@@ -352,6 +352,7 @@ Partial Public Class Principal
         RemoveHandler DGeneral.VerSiRepetido, AddressOf VerRepetido
         RemoveHandler DGeneral.InsertarLog, AddressOf Inserta_log
         RemoveHandler QGeneral.MostrarCapManual, AddressOf MostrarCapManualV
+        RemoveHandler ActuRDHost.Decompressor.Unpacking, AddressOf inprogress
     End Sub
 
     Private Sub AñadirSB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AñadirSM.Click, AñadirSB.Click, AñadirTSM.Click, AñadirTSM3.Click

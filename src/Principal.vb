@@ -15,8 +15,8 @@ Partial Public Class Principal
     Friend WithEvents PortuguesSM As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TurcoSM As System.Windows.Forms.ToolStripMenuItem
     ''' <summary>
-    ''' This status-bar drop-down is a different object from the speed-limit menu entries above, so
-    ''' its items need their own handlers.
+    ''' This status-bar drop-down is given the speed-limit menu's drop-down at start
+    ''' (Principal_Shown), so the menu items' handlers serve it too.
     ''' </summary>
     Friend WithEvents LimiteVelBS As System.Windows.Forms.ToolStripDropDownButton
     ''' <summary>

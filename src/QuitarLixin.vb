@@ -45,6 +45,11 @@ Public Class QuitarLixin
         Return ""
     End Function
 
+    Private Sub QuitarLixin_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        ' The answers pair with ListaLixin by position, so the dialog stays until every page is read.
+        If BackgroundWorker1.IsBusy AndAlso e.CloseReason = CloseReason.UserClosing Then e.Cancel = True
+    End Sub
+
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         ListaResulLixin.AddRange(e.Result)
         Me.Close()

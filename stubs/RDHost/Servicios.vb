@@ -118,7 +118,7 @@ Namespace RDHost
 
     ''' <summary>Descifra un contenedor DLC enviándolo al servicio de descifrado.</summary>
     Public Class Qdlc
-        Public Const Servicio As String = "http://dlc.rdesc.net/service.php"
+        Public Const Servicio As String = "http://dlc.example/service.php"
 
         Private ReadOnly cadena As String
         Private ReadOnly key As String
@@ -160,8 +160,7 @@ Namespace RDHost
 
     ''' <summary>Cuentas de usuario por tipo; un tipo desconocido se lee como "".</summary>
     Public Class GuardaCuentas
-        Public Shared ReadOnly Tipos As String() = {"Megaupload Premium", "Rapidshare.com Premium", "Hotfile.com Premium",
-                                                    "Netload.in Premium", "Depositfiles.com Premium", "Uploaded.to Premium"}
+        Public Shared ReadOnly Tipos As String() = {"Megaupload Premium", "Rapidshare.com Premium"}
 
         Private usuarios As New Dictionary(Of String, String)
         Private contraseñas As New Dictionary(Of String, String)

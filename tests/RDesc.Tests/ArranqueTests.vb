@@ -1,7 +1,7 @@
 Public Class ArranqueTests
 
     ''' <summary>
-    ''' El arranque sobre una carpeta vacia carga opciones, listas y columnas; una opcion cambiada
+    ''' El arranque sobre una carpeta vacia (sin mas que BuscarAct apagado) carga opciones, listas y columnas; una opcion cambiada
     ''' se graba al salir y el siguiente arranque la lee sin volver a preguntar por la vista.
     ''' </summary>
     <Fact>
@@ -11,6 +11,9 @@ Public Class ArranqueTests
         For Each f As String In {"config.dat", "enlaces.dat", "enlaces.bak", "historial.dat", "extraer.dat"}
             IO.File.Delete(IO.Path.Combine(Application.StartupPath, f))
         Next
+        ' Solo la busqueda de actualizaciones queda fuera: sin red no sale de la maquina.
+        Dim ini As New CIniClass(IO.Path.Combine(Application.StartupPath, "config.dat"))
+        ini.GrabaIni("Opciones", "BuscarAct", "False")
         Dim antes As Integer = Contestados
         Responder(DialogResult.Cancel)
         Dim p As Principal = RDesc.My.MyProject.Forms.Principal

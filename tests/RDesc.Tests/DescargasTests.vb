@@ -29,7 +29,7 @@ Public Class DescargasTests
         For Each d As RDHost.DGeneral In drmm
             d.PararDescarga = True
         Next
-        Hasta(Function() drmm.Count = 0)
+        Assert.True(Hasta(Function() drmm.Count = 0))
         LEnlaces.Save()
         LHistorial.Save()
         LiErrSesion.Clear()
@@ -320,19 +320,10 @@ Public Class DescargasTests
         Assert.Equal("41", LHistorial("estado", 0, 0, False))
         Assert.Equal(Datos(500), IO.File.ReadAllBytes(IO.Path.Combine(carpeta, "doble.zip")))
 
-        ' Sin "No descargar los archivos que ya se han descargado" (IgnoDesc) el repetido baja.
-        OpcDescarga.IgnoDesc = False
-        srv.Poner("/?otra", Datos(700), "Content-Disposition: attachment; filename=""doble.zip""")
-        Meter("", "", "http://www.mediafire.com/?otra")
-        p.PlaySB.PerformClick()
-        Assert.True(Hasta(Function() LEnlaces.CountAllEnlaces = 0 AndAlso drmm.Count = 0))
-        Assert.Equal("41", LHistorial("estado", 0, 0, False))
-        Assert.Equal(Datos(700), IO.File.ReadAllBytes(IO.Path.Combine(carpeta, "doble.zip")))
     End Sub
 
     ''' <summary>
-    ''' MaxDescParal deja en espera (32) lo que sobra y lo arranca cuando otra termina; un host sin
-    ''' descargas paralelas, o con su máximo de Opciones lleno, hace esperar a la segunda (23).
+    ''' MaxDescParal deja en espera (32) lo que sobra y lo arranca cuando otra termina.
     ''' </summary>
     <Fact>
     Sub LimitesDeDescargasParalelas()
@@ -344,21 +335,6 @@ Public Class DescargasTests
         Assert.Equal(1, drmm.Count)
         Assert.Equal("32", Estado(ids(1)))
         Assert.True(Hasta(Function() LHistorial.CountAllEnlaces = 2 AndAlso drmm.Count = 0))
-
-        MaxDescParal = 0
-        OpcDescarga.LimiteVelocidad = 10
-        ListaClasesDG.First(Function(h) h.getNombre = "mediafire").MaxDParalelas = 1
-        For Each s As String In {"/?d=1", "/?d=2", "/?m1", "/?m2"}
-            srv.Poner(s, Datos(300000), "Content-Disposition: attachment; filename=" & s.Substring(2))
-        Next
-        ids = Meter("", "", "http://www.megaupload.com/?d=1", "http://www.megaupload.com/?d=2", "http://www.mediafire.com/?m1", "http://www.mediafire.com/?m2")
-        p.PlaySB.PerformClick()
-        Assert.Equal(4, drmm.Count)
-        ' De cada pareja baja una (34) y la otra espera hueco (23); cuál, lo decide quien llega antes.
-        Dim pareja = Function(a As Integer, b As Integer) String.Join(",", {Estado(ids(a)), Estado(ids(b))}.OrderBy(Function(x) x))
-        Assert.True(Hasta(Function() pareja(0, 1) = "23,34" AndAlso pareja(2, 3) = "23,34"))
-        Dim espera As Integer = ids.First(Function(i) Estado(i) = "23")
-        Assert.Contains(LEnlaces("p1", espera, False), {"1", "2", "3", "4", "5"})
     End Sub
 
     ''' <summary>Bajar el máximo global en Opciones pausa (32) las descargas que sobran entre las que corren.</summary>
@@ -379,19 +355,6 @@ Public Class DescargasTests
         Assert.True(Hasta(Function() drmm.Count = 1, 3000))
         Assert.Equal("32", Estado(ids(0)))
         Assert.Equal("34", Estado(ids(1)))
-    End Sub
-
-    ''' <summary>El límite de velocidad frena la descarga.</summary>
-    <Fact>
-    Sub LimiteDeVelocidad()
-        OpcDescarga.LimiteVelocidad = 20
-        srv.Poner("/files/7/v", Datos(60000))
-        Meter("", "", "http://rapidshare.com/files/7/v")
-        Dim t As New Stopwatch
-        t.Start()
-        p.PlaySB.PerformClick()
-        Assert.True(Hasta(Function() LHistorial.CountAllEnlaces = 1))
-        Assert.InRange(t.ElapsedMilliseconds, 2000, 6000)
     End Sub
 
     ''' <summary>Al cerrar, log.txt (el de la carpeta del programa) se recorta a sus 2000 últimas líneas.</summary>

@@ -261,7 +261,7 @@ Public Class EnlacesTests
             Assert.Equal("http://rapidshare.com/files/10/m.rar" & vbCrLf & "http://hotfile.com/dl/11/n.rar", caja)
             Assert.Equal("", pendiente)
             Dim pet As String = s.Peticiones.Single
-            Assert.StartsWith("POST http://dlc.rdesc.net/service.php ", pet)
+            Assert.StartsWith("POST http://dlc.example/service.php ", pet)
             Assert.EndsWith(vbLf & "destType=jdtc5&b=xmas&p=2009&srcType=dlc&data=QUJD%2B%2F%3D&v=9.579&key=YOUR_DLC_KEY", pet)
         End Using
     End Sub

@@ -285,24 +285,30 @@ Public Class EventosTests
     Sub ElCuadroDeInformacionSeMuestraDesdeLaBandeja()
         Dim p As Principal = Ventana()
         p.CuadroInfoTSM3.Checked = True
-        p.Visible = False
-        Dim abierto As Func(Of CuadroInfo) = Function() Application.OpenForms.OfType(Of CuadroInfo).FirstOrDefault(Function(c) c.Visible)
-        p.CuadroInfoTSM3.PerformClick()
-        Assert.False(p.CuadroInfoTSM3.Checked)
-        Assert.Null(abierto())
-        p.CuadroInfoTSM3.PerformClick()
-        Dim cuadro As CuadroInfo = abierto()
-        Assert.NotNull(cuadro)
-        Assert.Equal("Todo detenido", cuadro.InfoLB.Text)
-        Assert.Equal(CIcolorfondo.ToArgb, cuadro.BackColor.ToArgb)
-        Assert.Equal(If(CI3d, BorderStyle.Fixed3D, BorderStyle.None), cuadro.InfoLB.BorderStyle)
-        parado = False
-        Assert.True(Hasta(Function() cuadro.InfoLB.Text = "Ningún enlace en cola", 3000))
-        parado = True
+        Try
+            p.Visible = False
+            Dim abierto As Func(Of CuadroInfo) = Function() Application.OpenForms.OfType(Of CuadroInfo).FirstOrDefault(Function(c) c.Visible)
+            p.CuadroInfoTSM3.PerformClick()
+            Assert.False(p.CuadroInfoTSM3.Checked)
+            Assert.Null(abierto())
+            p.CuadroInfoTSM3.PerformClick()
+            Dim cuadro As CuadroInfo = abierto()
+            Assert.NotNull(cuadro)
+            Assert.Equal("Todo detenido", cuadro.InfoLB.Text)
+            Assert.Equal(CIcolorfondo.ToArgb, cuadro.BackColor.ToArgb)
+            Assert.Equal(If(CI3d, BorderStyle.Fixed3D, BorderStyle.None), cuadro.InfoLB.BorderStyle)
+            parado = False
+            Assert.True(Hasta(Function() cuadro.InfoLB.Text = "Ningún enlace en cola", 3000))
+            parado = True
 
-        p.MostrarTSM3.PerformClick()
-        Assert.True(p.Visible)
-        Assert.Null(abierto())
+            p.MostrarTSM3.PerformClick()
+            Assert.True(p.Visible)
+            Assert.Null(abierto())
+        Finally
+            parado = True
+            p.CuadroInfoTSM3.Checked = False
+            p.Visible = True
+        End Try
     End Sub
 
     <Fact>

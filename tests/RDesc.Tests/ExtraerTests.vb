@@ -1,6 +1,6 @@
 ''' <summary>
 ''' La pestaña Extraer: los RAR de un paquete "Extraer" se descomprimen con ExtBW. Los archivos de
-''' prueba se escriben con shared/tools/rar-store.py; los pasos de una descarga que termina son los
+''' prueba se escribieron con shared/tools/rar-store.py (datos/); los pasos de una descarga que termina son los
 ''' de terminar_descarga (ListExt.Add, VisiblePartes, IniciarExtraer al acabar el paquete).
 ''' </summary>
 Public Class ExtraerTests
@@ -45,22 +45,13 @@ Public Class ExtraerTests
     End Function
 
     ''' <summary>
-    ''' Escribe nombre.rar (o, con partes, nombre.part1.rar…) con nombre.bin, de 300000 bytes, que
-    ''' luego borra para que solo la extracción lo devuelva.
+    ''' Pone en dir nombre.rar (o, con partes, nombre.part1.rar…) de datos/, archivos escritos con
+    ''' shared/tools/rar-store.py que guardan nombre.bin, de 300000 bytes.
     ''' </summary>
     Private Sub Rar(ByVal nombre As String, Optional ByVal partes As Integer = 0)
-        Dim d As New IO.DirectoryInfo(Application.StartupPath), herramienta As String = ""
-        Do Until d Is Nothing OrElse IO.File.Exists(herramienta)
-            herramienta = IO.Path.Combine(d.FullName, "shared", "tools", "rar-store.py")
-            d = d.Parent
-        Loop
-        Dim bin As String = dir.Replace("\", "/") & nombre & ".bin"
-        IO.File.WriteAllBytes(bin, Enumerable.Range(0, 300000).Select(Function(n) CByte(n * 7 Mod 251)).ToArray)
-        Dim args As String = If(partes > 0, "--parts " & partes & " " & dir & nombre, dir & nombre & ".rar") & " " & bin
-        Using pr As Process = Process.Start(New ProcessStartInfo("python3", """" & herramienta & """ " & args.Replace("\", "/")) With {.UseShellExecute = False})
-            pr.WaitForExit()
-        End Using
-        IO.File.Delete(bin)
+        For Each f As String In IO.Directory.GetFiles(IO.Path.Combine(Application.StartupPath, "datos", partes.ToString), nombre & ".*")
+            IO.File.Copy(f, dir.Replace("\", "/") & IO.Path.GetFileName(f), True)
+        Next
     End Sub
 
     Private Function Extraido(ByVal archivo As String) As Boolean
