@@ -83,15 +83,6 @@ Public Class DescargasTests
         Return LEnlaces("estado", id, False)
     End Function
 
-    Private Shared Function Hasta(ByVal cond As Func(Of Boolean), Optional ByVal ms As Integer = 10000) As Boolean
-        Dim fin As Date = Now.AddMilliseconds(ms)
-        While Now < fin
-            If cond() Then Return True
-            Esperar(20)
-        End While
-        Return cond()
-    End Function
-
     ''' <summary>Selecciona en la lista la fila del enlace con ese id.</summary>
     Private Shared Sub Seleccionar(ByVal lista As ClistView, ByVal id As Integer)
         lista.SelectedIndices.Clear()

@@ -23,6 +23,16 @@ Module Dialogos
         t.Start()
     End Sub
 
+    ''' <summary>Procesa los mensajes hasta que se cumple la condicion o pasan ms milisegundos; dice si se cumplio.</summary>
+    Function Hasta(ByVal condicion As Func(Of Boolean), Optional ByVal ms As Integer = 10000) As Boolean
+        Dim fin As Date = Now.AddMilliseconds(ms)
+        While Now < fin
+            If condicion() Then Return True
+            Esperar(20)
+        End While
+        Return condicion()
+    End Function
+
     ''' <summary>Procesa los mensajes pendientes durante ms milisegundos.</summary>
     Sub Esperar(ByVal ms As Integer)
         Dim fin As Date = Now.AddMilliseconds(ms)

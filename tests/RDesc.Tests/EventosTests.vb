@@ -11,15 +11,6 @@ Public Class EventosTests
         GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(t, New Object() {EventArgs.Empty})
     End Sub
 
-    Private Shared Function Hasta(ByVal condicion As Func(Of Boolean), Optional ByVal ms As Integer = 5000) As Boolean
-        Dim fin As Date = Now.AddMilliseconds(ms)
-        While Now < fin
-            If condicion() Then Return True
-            Esperar(20)
-        End While
-        Return condicion()
-    End Function
-
     ''' <summary>Ejecuta la accion; cualquier dialogo modal que abra se cierra y se cuenta.</summary>
     Private Shared Function DialogosAbiertos(ByVal accion As Action) As Integer
         Dim n As Integer = 0

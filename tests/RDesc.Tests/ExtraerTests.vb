@@ -21,7 +21,7 @@ Public Class ExtraerTests
     End Sub
 
     Sub Dispose() Implements IDisposable.Dispose
-        Esperar_que(Function() Not p.ExtBW.IsBusy)
+        Assert.True(Hasta(Function() Not p.ExtBW.IsBusy), "tiempo agotado")
         ListExt = New LExtraer
         ListExt.Save()
         APermanente = False : ExtraerSubdirectorio = False
@@ -68,14 +68,6 @@ Public Class ExtraerTests
         Return p.ExtraerLV.Items(fila).SubItems(1).Text
     End Function
 
-    Private Sub Esperar_que(ByVal cond As Func(Of Boolean), Optional ByVal ms As Integer = 10000)
-        Dim fin As Date = Now.AddMilliseconds(ms)
-        While Not cond() AndAlso Now < fin
-            Esperar(20)
-        End While
-        Assert.True(cond(), "tiempo agotado")
-    End Sub
-
     ''' <summary>
     ''' Un .rar suelto y un juego de tres partes de un paquete "Extraer": cada parte que termina sin
     ''' sus compañeras espera oculta; con todas se muestra y, al acabar el paquete, todo se extrae en
@@ -94,7 +86,7 @@ Public Class ExtraerTests
         Assert.True(Descargado(np, "juego.part3.rar"))
         Assert.True(Descargado(np, "uno.rar"))
         p.IniciarExtraer(np)
-        Esperar_que(Function() ListExt.AMostrar.Count = 0 AndAlso Not p.ExtBW.IsBusy)
+        Assert.True(Hasta(Function() ListExt.AMostrar.Count = 0 AndAlso Not p.ExtBW.IsBusy), "tiempo agotado")
         Assert.True(Extraido(dir & "uno.bin"))
         Assert.True(Extraido(dir & "juego.bin"))
         Assert.Equal(0, p.ExtraerLV.Items.Count)
@@ -118,14 +110,14 @@ Public Class ExtraerTests
         Assert.True(Descargado(np, "uno.rar"))
         APermanente = True
         p.IniciarExtraer(np)
-        Esperar_que(Function() Existe("uno.bin") AndAlso Not p.ExtBW.IsBusy)
+        Assert.True(Hasta(Function() Existe("uno.bin") AndAlso Not p.ExtBW.IsBusy), "tiempo agotado")
         Assert.False(Existe("uno.rar"))
         Assert.True(Existe("juego.part1.rar") AndAlso Existe("juego.part2.rar"))
         Assert.Equal({dir & "juego.part1.rar", dir & "juego.part2.rar"}, ListExt(LEnlaces.TickCount(otro)))
         IO.File.Move(dir & "juego.part3.tmp", dir & "juego.part3.rar")
         Assert.True(Descargado(otro, "juego.part3.rar"))
         p.IniciarExtraer(otro)
-        Esperar_que(Function() ListExt.AMostrar.Count = 0 AndAlso Not p.ExtBW.IsBusy)
+        Assert.True(Hasta(Function() ListExt.AMostrar.Count = 0 AndAlso Not p.ExtBW.IsBusy), "tiempo agotado")
         Assert.Equal({"juego.bin", "uno.bin"}, IO.Directory.GetFiles(dir.Replace("\", "/")).Select(Function(f) IO.Path.GetFileName(f)).OrderBy(Function(f) f))
     End Sub
 
@@ -142,7 +134,7 @@ Public Class ExtraerTests
         Descargado(np, "juego.part2.rar")
         ExtraerSubdirectorio = True
         p.IniciarExtraer(np)
-        Esperar_que(Function() ListExt.AMostrar.Count = 0 AndAlso Not p.ExtBW.IsBusy)
+        Assert.True(Hasta(Function() ListExt.AMostrar.Count = 0 AndAlso Not p.ExtBW.IsBusy), "tiempo agotado")
         Assert.True(Extraido(dir & "uno\uno.bin"))
         Assert.True(Extraido(dir & "juego\juego.bin"))
     End Sub
@@ -159,12 +151,12 @@ Public Class ExtraerTests
         Descargado(np, "juego.part1.rar")
         Descargado(np, "juego.part2.rar")
         p.IniciarExtraer(np)
-        Esperar_que(Function() ListExt.AMostrar(0).CError AndAlso Not p.ExtBW.IsBusy)
+        Assert.True(Hasta(Function() ListExt.AMostrar(0).CError AndAlso Not p.ExtBW.IsBusy), "tiempo agotado")
         Assert.Contains("juego.part3.rar", EstadoFila(0))
         Assert.False(Existe("juego.bin"))
         IO.File.Move(dir & "juego.part3.tmp", dir & "juego.part3.rar")
         p.ExtraerSB.PerformClick()
-        Esperar_que(Function() ListExt.AMostrar.Count = 0 AndAlso Not p.ExtBW.IsBusy)
+        Assert.True(Hasta(Function() ListExt.AMostrar.Count = 0 AndAlso Not p.ExtBW.IsBusy), "tiempo agotado")
         Assert.True(Extraido(dir & "juego.bin"))
     End Sub
 
@@ -184,7 +176,7 @@ Public Class ExtraerTests
         Descargado(np, "uno.rar")
         APermanente = True
         p.IniciarExtraer(np)
-        Esperar_que(Function() Existe("uno.bin") AndAlso Not p.ExtBW.IsBusy)
+        Assert.True(Hasta(Function() Existe("uno.bin") AndAlso Not p.ExtBW.IsBusy), "tiempo agotado")
         Assert.Equal(1, p.ExtraerLV.Items.Count)
         Assert.Equal("file crc mismatch", EstadoFila(0))
         Assert.True(Existe("malo.rar"))
@@ -208,12 +200,12 @@ Public Class ExtraerTests
         AddHandler ActuRDHost.Decompressor.Unpacking, frenar
         Try
             p.IniciarExtraer(np)
-            Esperar_que(Function() p.ExtraerLV.Items.Count = 2 AndAlso EstadoFila(0).EndsWith("% completado"))
+            Assert.True(Hasta(Function() p.ExtraerLV.Items.Count = 2 AndAlso EstadoFila(0).EndsWith("% completado")), "tiempo agotado")
             p.DetenerExtSB.PerformClick()
         Finally
             seguir.Set()
         End Try
-        Esperar_que(Function() Not p.ExtBW.IsBusy)
+        Assert.True(Hasta(Function() Not p.ExtBW.IsBusy), "tiempo agotado")
         RemoveHandler ActuRDHost.Decompressor.Unpacking, frenar
         Assert.Equal("", EstadoFila(0))
         Assert.False(ListExt.AMostrar(0).CError)
@@ -231,7 +223,7 @@ Public Class ExtraerTests
         Dim np As Integer = Paquete()
         Descargado(np, "clave.rar")
         p.IniciarExtraer(np)
-        Esperar_que(Function() ListExt.AMostrar(0).CError AndAlso Not p.ExtBW.IsBusy)
+        Assert.True(Hasta(Function() ListExt.AMostrar(0).CError AndAlso Not p.ExtBW.IsBusy), "tiempo agotado")
         Assert.Equal("file crc mismatch", EstadoFila(0))
         p.TabControl1.SelectedIndex = 2
         p.ExtraerLV.Items(0).Selected = True
@@ -243,7 +235,7 @@ Public Class ExtraerTests
         GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p.ExtraerLV, {EventArgs.Empty})
         Assert.Equal("clave", ListExt.AMostrar(0).PassEx)
         p.ExtraerSB.PerformClick()
-        Esperar_que(Function() ListExt.AMostrar.Count = 0 AndAlso Not p.ExtBW.IsBusy)
+        Assert.True(Hasta(Function() ListExt.AMostrar.Count = 0 AndAlso Not p.ExtBW.IsBusy), "tiempo agotado")
         Assert.Equal("contenido secreto" & vbLf, IO.File.ReadAllText(dir.Replace("\", "/") & "secreto.txt"))
     End Sub
 
@@ -261,7 +253,7 @@ Public Class ExtraerTests
         Esperar(200)
         ListExt = New LExtraer
         Dim p2 As Principal = Ventana()
-        Esperar_que(Function() Existe("secreto.txt") AndAlso Not p2.ExtBW.IsBusy)
+        Assert.True(Hasta(Function() Existe("secreto.txt") AndAlso Not p2.ExtBW.IsBusy), "tiempo agotado")
         Assert.Equal(0, ListExt.AMostrar.Count)
     End Sub
 
