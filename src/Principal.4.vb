@@ -80,7 +80,7 @@ Partial Public Class Principal
                     LEnlaces("estado", ID, False) = 42
                     LEnlaces("p1", ID, False) = i.NombreError
                     Try
-                        If Sonidos(1, 1) = "True" Then My.Computer.Audio.Play(Sonidos(1, 0), AudioPlayMode.Background)
+                        If Sonidos(1, 1) = "True" AndAlso IO.File.Exists(Sonidos(1, 0)) Then My.Computer.Audio.Play(Sonidos(1, 0), AudioPlayMode.Background)
                     Catch er As Exception
 
                     End Try
@@ -114,7 +114,7 @@ Partial Public Class Principal
                         LEnlaces("archivo", ID, False) = i.archivo
 
                         Try
-                            If Sonidos(0, 1) = "True" Then My.Computer.Audio.Play(Sonidos(0, 0), AudioPlayMode.Background)
+                            If Sonidos(0, 1) = "True" AndAlso IO.File.Exists(Sonidos(0, 0)) Then My.Computer.Audio.Play(Sonidos(0, 0), AudioPlayMode.Background)
                         Catch er As Exception
                         End Try
                         If i.archivo.EndsWith(".rar") And LEnlaces.Extraer(np) Then

@@ -72,10 +72,9 @@ Partial Public Class Principal
             Me.PausarIniciar(0, True)
             Dim pro = New Process
             Dim ind = OpcDescarga.Reconector.LastIndexOf("\")
-            ' The configured path is split at its last backslash. For "C:\tools\recon.exe", the
-            ' working directory is "C:\tools" and the file name is "recon.exe".
-            pro.StartInfo.WorkingDirectory = OpcDescarga.Reconector.Substring(0, OpcDescarga.Reconector.LastIndexOf("\"))
-            pro.StartInfo.FileName = OpcDescarga.Reconector.Substring(OpcDescarga.Reconector.LastIndexOf("\") + 1)
+            ' The program runs in its own folder: "C:\tools\recon.exe" in "C:\tools".
+            pro.StartInfo.WorkingDirectory = IO.Path.GetDirectoryName(OpcDescarga.Reconector)
+            pro.StartInfo.FileName = OpcDescarga.Reconector
             pro.StartInfo.Arguments = OpcDescarga.ParamReconec
             pro.Start()
             Try

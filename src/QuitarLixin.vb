@@ -52,7 +52,7 @@ Public Class QuitarLixin
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         ListaResulLixin.AddRange(e.Result)
-        Me.Close()
+        Me.DialogResult = DialogResult.OK
     End Sub
 
 End Class

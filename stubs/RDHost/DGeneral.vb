@@ -1,7 +1,8 @@
 ' Stand-in for the outside RDHost assembly (class RDHost.DGeneral and its nested types), written
 ' from the program's callers (see shared/ref/API.md §1, §3, §4, §6 and DECISIONS.md §3, §4).
 ' The download itself is a plain HTTP GET through the program's proxy setting; nothing a remote
-' host alone decides (captchas, waiting times, premium limits) is imitated.
+' host alone decides (captchas, waiting times, premium limits) is imitated. A host whose manual
+' captcha option is on asks for the text of its server's /captcha.png and sends it along.
 
 Namespace RDHost
 
@@ -154,6 +155,7 @@ Namespace RDHost
         ' Límite de velocidad común a todas las descargas: momento en que puede leerse el siguiente bloque.
         Private Shared ReadOnly Cerrojo As New Object
         Private Shared ReadOnly Repetidos As New Object
+        Private Shared ReadOnly Captchas As New Object
         Private Shared SiguienteLectura As Long
 
         Shared Sub New()
@@ -400,14 +402,44 @@ Namespace RDHost
             End SyncLock
         End Sub
 
+        ''' <summary>Opción "captcha manual" de este host (OpcDescarga.*Manual).</summary>
+        Private Function CaptchaManual() As Boolean
+            Select Case nombre
+                Case "megaupload" : Return Opc.MegaManual
+                Case "gigasize" : Return Opc.GigaManual
+                Case "netload" : Return Opc.NetlManual
+                Case "hotfile" : Return Opc.HotfManual
+                Case "easyshare" : Return Opc.EasyManual
+                Case "badongo" : Return Opc.BadoManual
+                Case "ziddu" : Return Opc.ZidduManual
+                Case "letitbit" : Return Opc.LetitbitManual
+                Case "megashares" : Return Opc.MegasharesManual
+            End Select
+            Return False
+        End Function
+
         Private Sub Bajar()
             Dim intento As Integer = 0
             Do
                 NombreError = ""
+                Dim url As String = link, captcha As String = "", espera As ClaseC = ClaseC.error_descarga
                 Try
+                    If CaptchaManual() Then
+                        ' El programa contesta en Opc.Tag, que comparten todas las descargas; "" es cancelar.
+                        SyncLock Captchas
+                            Opc.Tag = ""
+                            RaiseEvent MostrarCapManual(New Uri(link).GetLeftPart(UriPartial.Authority) & "/captcha.png")
+                            captcha = CStr(Opc.Tag)
+                        End SyncLock
+                        If captcha = "" Then
+                            NombreError = "@DG_ErrorObtenerEnlace"
+                            Return
+                        End If
+                        url &= If(link.Contains("?"), "&", "?") & "captcha=" & Uri.EscapeDataString(captcha)
+                    End If
                     Estado(ClaseC.Conectando_Servidor)
                     Log("Conectando con " & link & If(Opc.Proxy, " a través del proxy " & Opc.ServidorP & ":" & Opc.PuertoP, ""))
-                    Using resp As HttpWebResponse = CType(Red.Peticion(link, Opc, "GET").GetResponse(), HttpWebResponse)
+                    Using resp As HttpWebResponse = CType(Red.Peticion(url, Opc, "GET").GetResponse(), HttpWebResponse)
                         Dim nom As String = Red.NombreArchivo(resp)
                         ' La respuesta llega en Opc.Ignorar, que comparten todas las descargas.
                         Dim repetido As Boolean
@@ -432,6 +464,8 @@ Namespace RDHost
                     Dim r As HttpWebResponse = CType(ex.Response, HttpWebResponse)
                     NombreError = CInt(r.StatusCode) & " " & r.StatusDescription
                     r.Close()
+                    ' Con captcha, la negativa del servidor es un captcha incorrecto.
+                    If captcha <> "" Then espera = ClaseC.captcha
                 Catch ex As WebException
                     ' Sin respuesta (conexión rechazada, tiempo agotado): "@" y una clave de Resources.
                     Log(link & ": " & ex.Message)
@@ -444,7 +478,7 @@ Namespace RDHost
                 intento += 1
                 Log(String.Format("Fallo en {0} ({1}); reintento {2} de {3} en {4} s", link, NombreError, intento, Opc.NumReintentosMax, Opc.TimEsperaReint))
                 For seg As Integer = Opc.TimEsperaReint To 1 Step -1
-                    Estado(ClaseC.error_descarga, seg.ToString)
+                    Estado(espera, seg.ToString)
                     For k As Integer = 1 To 4
                         If PararDescarga Then Return
                         Thread.Sleep(250)

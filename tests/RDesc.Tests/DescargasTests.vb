@@ -391,4 +391,49 @@ Public Class DescargasTests
         Assert.Contains(srv.Peticiones, Function(r) r.StartsWith("HEAD http://rapidshare.com/files/8/esta.rar "))
     End Sub
 
+    ''' <summary>
+    ''' Con el captcha manual de Megaupload, Play abre la ventana del captcha con la imagen del servidor
+    ''' del enlace y manda el texto con la descarga: uno rechazado muestra el reintento y se pide otra
+    ''' vez, el bueno baja el archivo y cancelar deja el enlace en error. Rapidshare no pide nada.
+    ''' </summary>
+    <Fact>
+    Sub ElCaptchaManualSePideYViajaConLaDescarga()
+        Using b As New Bitmap(60, 20), m As New IO.MemoryStream
+            b.Save(m, Imaging.ImageFormat.Png)
+            srv.Poner("/captcha.png", m.ToArray)
+        End Using
+        srv.Poner("/?d=CAP&captcha=x7k2", Datos(100), "Content-Disposition: attachment; filename=""cap.bin""")
+        srv.Poner("/files/1/libre.bin", Datos(50))
+        OpcDescarga.MegaManual = True : OpcDescarga.NumReintentosMax = 1 : OpcDescarga.TimEsperaReint = 1
+        Dim imagenes As New List(Of String)
+        Dim contestar = Sub(resultado As DialogResult, texto As String) Responder(resultado, Sub(f)
+                                                                                                   Dim c As CapManual = CType(f, CapManual)
+                                                                                                   imagenes.Add(texto & If(c.CaptchaPB.Image Is Nothing, " sin imagen", ""))
+                                                                                                   c.TextoTB.Text = texto
+                                                                                               End Sub)
+        Try
+            Dim ids As List(Of Integer) = Meter("", "", "http://www.megaupload.com/?d=CAP", "http://rapidshare.com/files/1/libre.bin")
+            contestar(DialogResult.OK, "malo")
+            p.PlaySB.PerformClick()
+            Assert.True(Hasta(Function() Estado(ids(0)) = "28"))
+            Assert.Equal("Captcha incorrecto; nuevo intento (1)", LEnlaces.EstadoS(0, 0))
+            contestar(DialogResult.OK, "x7k2")
+            Assert.True(Hasta(Function() parado AndAlso drmm.Count = 0))
+            Assert.Equal({"malo", "x7k2"}, imagenes)
+            Assert.Equal(Datos(100), IO.File.ReadAllBytes(IO.Path.Combine(carpeta, "cap.bin")))
+            Assert.Equal(2, LHistorial.CountAllEnlaces)
+            Assert.Equal({"GET http://rapidshare.com/files/1/libre.bin ", "GET http://www.megaupload.com/?d=CAP&captcha=malo ", "GET http://www.megaupload.com/?d=CAP&captcha=x7k2 "},
+                         srv.Peticiones.Where(Function(r) r.StartsWith("GET http://www.megaupload.com/?") OrElse r.StartsWith("GET http://rapidshare")).Select(Function(r) r.Substring(0, r.IndexOf(" ", 4) + 1)).OrderBy(Function(r) r).ToArray)
+
+            Dim id As Integer = Meter("", "", "http://www.megaupload.com/?d=CAP")(0)
+            contestar(DialogResult.Cancel, "x7k2")
+            p.PlaySB.PerformClick()
+            Assert.True(Hasta(Function() parado AndAlso drmm.Count = 0))
+            Assert.Equal("42", Estado(id))
+            Assert.Equal("@DG_ErrorObtenerEnlace", LEnlaces("p1", id, False))
+        Finally
+            OpcDescarga.MegaManual = False
+        End Try
+    End Sub
+
 End Class

@@ -93,42 +93,6 @@ Public Class EventosTests
         Next
     End Sub
 
-    ''' <summary>El motor pide el captcha con la ruta o la direccion de la imagen y lee la respuesta.</summary>
-    <Fact>
-    Sub ElCaptchaManualMuestraLaImagenYDevuelveElTexto()
-        Dim p As Principal = Ventana()
-        Dim ruta As String = IO.Path.Combine(IO.Path.GetTempPath(), "rdesc_captcha.png")
-        Using b As New Bitmap(60, 20)
-            b.Save(ruta, Imaging.ImageFormat.Png)
-        End Using
-        ' Solo el manejador que esta ventana registro en DGeneral.MostrarCapManual.
-        Dim evento As [Delegate] = CType(GetType(RDHost.DGeneral).GetField("MostrarCapManualEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), [Delegate])
-        Dim pedir As [Delegate] = evento.GetInvocationList().First(Function(d) d.Target Is p)
-        Dim imagen As Image = Nothing
-
-        Responder(DialogResult.OK, Sub(f)
-                                       imagen = CType(f, CapManual).CaptchaPB.Image
-                                       CType(f, CapManual).TextoTB.Text = "x7k2"
-                                   End Sub)
-        pedir.DynamicInvoke(ruta)
-        Assert.NotNull(imagen)
-        Assert.Equal("x7k2", OpcDescarga.Tag)
-
-        Using s As New Servidor
-            s.UsarComoProxy()
-            s.Poner("/captcha.png", IO.File.ReadAllBytes(ruta))
-            imagen = Nothing
-            Responder(DialogResult.Cancel, Sub(f)
-                                               imagen = CType(f, CapManual).CaptchaPB.Image
-                                               CType(f, CapManual).TextoTB.Text = "no"
-                                           End Sub)
-            pedir.DynamicInvoke("http://captcha.example/captcha.png")
-            Assert.NotNull(imagen)
-            Assert.Equal("", OpcDescarga.Tag)
-        End Using
-        OpcDescarga.Proxy = False
-    End Sub
-
     <Fact>
     Sub ElReconectorSeActivaSoloConUnProgramaConfigurado()
         Dim p As Principal = Ventana()

@@ -305,7 +305,7 @@ Public Class OpcionesTests
 
     ''' <summary>
     ''' Cada idioma del menu fija Idioma y la cultura, marca solo su elemento y renombra menus,
-    ''' botones, pestañas y columnas con los textos neutros; el elegido se guarda en config.dat.
+    ''' botones, pestañas y columnas con los textos de su idioma; el elegido se guarda en config.dat.
     ''' </summary>
     <Fact>
     Sub IdiomaRenombraMarcaSoloElElegidoYSeGuarda()
@@ -318,8 +318,10 @@ Public Class OpcionesTests
                 Assert.Equal(item.Tag, Idioma)
                 Assert.Equal(item.Tag, Threading.Thread.CurrentThread.CurrentUICulture.Name)
                 Assert.Equal({item}, p.IdiomaSM.DropDownItems.OfType(Of ToolStripMenuItem).Where(Function(m) m.Checked).ToArray)
-                Assert.Equal({"Archivo", "Iniciar todo", String.Format("Historial ({0})", LHistorial.CountAllEnlaces), "Enlace"},
+                Dim c As New Globalization.CultureInfo(CStr(item.Tag)), r As System.Resources.ResourceManager = RDesc.My.Resources.Resources.ResourceManager
+                Assert.Equal({r.GetString("ArchivoSM_Text", c), r.GetString("PlaySB_ToolTipText", c), String.Format(r.GetString("Modulo_HistorialN", c), LHistorial.CountAllEnlaces), r.GetString("P_" & p.ListaVEnlaces.Columns(0).Tag, c)},
                              {p.ArchivoSM.Text, p.PlaySB.ToolTipText, p.TabPage2.Text, p.ListaVEnlaces.Columns(0).Text})
+                Assert.Equal(item Is p.EspañolSM, p.ArchivoSM.Text = "Archivo")
             Next
 
             p.InglesSM.PerformClick()
@@ -327,6 +329,7 @@ Public Class OpcionesTests
             Assert.Equal("en", Leer("Idioma"))
             Assert.Equal("en", Idioma)
             Assert.True(p.InglesSM.Checked And Not p.EspañolSM.Checked)
+            Assert.Equal({"File", "Start all"}, {p.ArchivoSM.Text, p.PlaySB.ToolTipText})
         Finally
             p.EspañolSM.PerformClick()
             Threading.Thread.CurrentThread.CurrentUICulture = cultura
