@@ -20,6 +20,8 @@ Public Class DescargasTests
         LiErrSesion.Clear()
         MaxDescParal = 0 : ReintError = False : IniciarAñ = False : IniciarAb = False : GuardaComent = False
         OpcDescarga.NumReintentosMax = 0 : OpcDescarga.LimiteVelocidad = 0 : OpcDescarga.IgnoDesc = True
+        ' Los sonidos de fin y de error apuntan a archivos que no existen: no deben tumbar el programa.
+        Sonidos(0, 0) = IO.Path.Combine(carpeta, "fin.wav") : Sonidos(0, 1) = "True" : Sonidos(1, 0) = IO.Path.Combine(carpeta, "error.wav") : Sonidos(1, 1) = "True"
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -37,6 +39,7 @@ Public Class DescargasTests
         MaxDescParal = 0 : ReintError = False : IniciarAñ = False
         OpcDescarga.LimiteVelocidad = 0 : OpcDescarga.IgnoDesc = True
         OpcDescarga.Proxy = False
+        Sonidos(0, 1) = "False" : Sonidos(1, 1) = "False"
         For Each h As RDHost.DGeneral In ListaClasesDG
             h.MaxDParalelas = h.getMaxDefecto
         Next

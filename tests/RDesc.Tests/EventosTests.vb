@@ -123,6 +123,28 @@ Public Class EventosTests
         OpcDescarga.Reconector = ""
     End Sub
 
+    ''' <summary>Ejecutar ahora lanza el reconector por su ruta entera, en su carpeta y con sus parametros, y despues reanuda.</summary>
+    <Fact>
+    Sub EjecutarAhoraLanzaElReconectorEnSuCarpeta()
+        Dim p As Principal = Ventana()
+        Dim carpeta As String = IO.Path.Combine(IO.Path.GetTempPath(), "rdesc reconector")
+        Dim salida As String = IO.Path.Combine(carpeta, "salida.txt")
+        IO.Directory.CreateDirectory(carpeta)
+        IO.File.Delete(salida)
+        IO.File.WriteAllText(IO.Path.Combine(carpeta, "reconectar.sh"), "#!/bin/sh" & vbLf & "echo ""$* $(pwd)"" > salida.txt" & vbLf)
+        Process.Start("chmod", "+x """ & IO.Path.Combine(carpeta, "reconectar.sh") & """").WaitForExit()
+        OpcDescarga.Reconector = IO.Path.Combine(carpeta, "reconectar.sh")
+        OpcDescarga.ParamReconec = "uno dos"
+        OpcDescarga.EsperarTermino = True
+        Try
+            p.EjecutarAhoraSB.PerformClick()
+            Assert.Equal("uno dos " & carpeta, IO.File.ReadAllText(salida).Trim)
+            Assert.False(OpcDescarga.ReconActivo)
+        Finally
+            OpcDescarga.Reconector = "" : OpcDescarga.ParamReconec = "" : OpcDescarga.EsperarTermino = False
+        End Try
+    End Sub
+
     <Fact>
     Sub ApagarTrasElArchivoActualMarcaBotonYMenu()
         Dim p As Principal = Ventana()
