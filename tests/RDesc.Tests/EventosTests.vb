@@ -6,6 +6,15 @@ Public Class EventosTests
 
     Private Shared ReadOnly Config As String = IO.Path.Combine(Application.StartupPath, "config.dat")
 
+    ''' <summary>Un programa falso: un guion de shell con esa orden, en esa carpeta; su ruta.</summary>
+    Private Shared Function Guion(ByVal carpeta As String, ByVal nombre As String, ByVal orden As String) As String
+        Dim ruta As String = IO.Path.Combine(carpeta, nombre)
+        IO.Directory.CreateDirectory(carpeta)
+        IO.File.WriteAllText(ruta, "#!/bin/sh" & vbLf & orden & vbLf)
+        Process.Start("chmod", "+x """ & ruta & """").WaitForExit()
+        Return ruta
+    End Function
+
     ''' <summary>Lanza el Tick de un temporizador del programa como lo hace el propio temporizador.</summary>
     Private Shared Sub Disparar(ByVal t As Timer)
         GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(t, New Object() {EventArgs.Empty})
@@ -129,11 +138,8 @@ Public Class EventosTests
         Dim p As Principal = Ventana()
         Dim carpeta As String = IO.Path.Combine(IO.Path.GetTempPath(), "rdesc reconector")
         Dim salida As String = IO.Path.Combine(carpeta, "salida.txt")
-        IO.Directory.CreateDirectory(carpeta)
+        OpcDescarga.Reconector = Guion(carpeta, "reconectar.sh", "echo ""$* $(pwd)"" > salida.txt")
         IO.File.Delete(salida)
-        IO.File.WriteAllText(IO.Path.Combine(carpeta, "reconectar.sh"), "#!/bin/sh" & vbLf & "echo ""$* $(pwd)"" > salida.txt" & vbLf)
-        Process.Start("chmod", "+x """ & IO.Path.Combine(carpeta, "reconectar.sh") & """").WaitForExit()
-        OpcDescarga.Reconector = IO.Path.Combine(carpeta, "reconectar.sh")
         OpcDescarga.ParamReconec = "uno dos"
         OpcDescarga.EsperarTermino = True
         Try
@@ -167,10 +173,8 @@ Public Class EventosTests
         Dim p As Principal = Ventana()
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "rdesc_apagar")
         Dim salida As String = IO.Path.Combine(dir, "apagado.txt")
-        IO.Directory.CreateDirectory(dir)
+        Guion(dir, "shutdown.exe", "echo ""$@"" > " & salida)
         IO.File.Delete(salida)
-        IO.File.WriteAllText(IO.Path.Combine(dir, "shutdown.exe"), "#!/bin/sh" & vbLf & "echo ""$@"" > " & salida & vbLf)
-        Process.Start("chmod", "+x " & IO.Path.Combine(dir, "shutdown.exe")).WaitForExit()
         Dim path As String = Environment.GetEnvironmentVariable("PATH")
         ' La cuenta de 30 s se acelera en cuanto la ventana esta abierta.
         Dim acelerar As Action = Sub()
