@@ -166,25 +166,25 @@ Public Class Añadir
     End Sub
 
     Private Sub AceptarBT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AceptarBT.Click
-        añadir(True)
-        ' Accept appends the package at the end; AñadirPBT inserts it at the top.
-        Me.DialogResult = Windows.Forms.DialogResult.Yes
+        ' Accept appends the package at the end; AñadirPBT inserts it at the top. When nothing
+        ' could be added the dialog stays open.
+        If añadir(True) Then Me.DialogResult = Windows.Forms.DialogResult.Yes
         IgRepetidos = RepetCB.Checked
     End Sub
 
-    Private Sub añadir(ByVal fin As Boolean)
+    Private Function añadir(ByVal fin As Boolean) As Boolean
         PonerEnDestinoC = Me.CheckBox1.Checked
         Me.EnlacesTB.Text = limpiar(True)
         ' Links from lix.in are still present after replacement, so nothing is added and the
         ' dialog stays open.
-        If EnlacesTB.Text.IndexOf("http://lix.in/") > -1 Then Exit Sub
-        If EnlacesTB.Text = "" Then Exit Sub
+        If EnlacesTB.Text.IndexOf("http://lix.in/") > -1 Then Return False
+        If EnlacesTB.Text = "" Then Return False
         If Not My.Computer.FileSystem.DirectoryExists(Me.PathCOB.Text) Then
             Try
                 My.Computer.FileSystem.CreateDirectory(Me.PathCOB.Text)
             Catch ex As Exception
                 MessageBox.Show(DameCadena("Añadir_DirectorioInvalido"), DameCadena("Añadir_DirectorioNoValidoT"), MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Exit Sub
+                Return False
             End Try
         End If
 
@@ -255,7 +255,8 @@ Public Class Añadir
         If PathDefecUlt Then PathDefecto = Me.PathCOB.Text
         actualizar_interface()
         Me.Close()
-    End Sub
+        Return True
+    End Function
 
     Private Function ver_si_añadir(ByRef resprepe As Integer, ByVal Enrepe As String)
         ' Returns True when the link must be skipped. With RepetCB checked, every duplicate is
@@ -294,8 +295,7 @@ Public Class Añadir
     End Sub
 
     Private Sub AñadirPBT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AñadirPBT.Click
-        añadir(False)
-        Me.DialogResult = Windows.Forms.DialogResult.No
+        If añadir(False) Then Me.DialogResult = Windows.Forms.DialogResult.No
         IgRepetidos = RepetCB.Checked
     End Sub
 

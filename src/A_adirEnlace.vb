@@ -283,9 +283,10 @@ Public Class frmAñadir
         Else
             PathCOB.Text = DirectorioFB.SelectedPath
         End If
-        ' This is set after the TextChanged handler has run, so PathInicial keeps the chosen
-        ' folder with its trailing backslash.
-        PathInicial = PathCOB.Text
+        ' This is set after the TextChanged handler has run. With the folder name added, the
+        ' handler has already cut PathInicial back to the chosen folder; otherwise PathInicial
+        ' keeps the chosen folder with its trailing backslash.
+        If Not (AñadirNombreCHB.Checked And VistaCarpetas) Then PathInicial = PathCOB.Text
 
     End Sub
 
@@ -450,8 +451,12 @@ Public Class frmAñadir
                 If PaqueteSel = -1 Then 'Uso el fichero de enlaces por defecto
                     ' PathCOB.Text is not empty here, because an empty path fails CreateDirectory
                     ' above and returns.
+                    ' The handler is off while the backslash is added, so the folder name is not
+                    ' appended a second time.
                     If PathCOB.Text.Substring(PathCOB.Text.Length - 1) <> "\" Then
+                        RemoveHandler PathCOB.TextChanged, AddressOf PathCOB_TextChanged
                         PathCOB.Text = PathCOB.Text & "\"
+                        AddHandler PathCOB.TextChanged, AddressOf PathCOB_TextChanged
                     End If
 
                     Dim CarpetaSel As Integer = -1

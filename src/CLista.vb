@@ -74,7 +74,7 @@ Public Class CLista
     Default Property Datos(ByVal Key As String, ByVal IdEnlace As Integer, Optional ByVal NoEvento As Boolean = False) As String
         Get
             Dim ubicacion() As Integer = VerPorId(IdEnlace)
-            If ubicacion Is Nothing Then
+            If ubicacion(0) = -1 Then
                 Return Nothing
             End If
             Datos = Datos(Key, ubicacion(0), ubicacion(1), False)
@@ -96,7 +96,7 @@ Public Class CLista
     Default WriteOnly Property Datos(ByVal Key As List(Of String), ByVal IdEnlace As Integer) As List(Of String)
         Set(ByVal value As List(Of String))
             Dim ubicacion() As Integer = VerPorId(IdEnlace)
-            If ubicacion Is Nothing Then Exit Property
+            If ubicacion(0) = -1 Then Exit Property
             For i = 0 To Key.Count - 1
                 Datos(Key(i), ubicacion(0), ubicacion(1), True) = value(i)
             Next
@@ -222,10 +222,10 @@ Public Class CLista
             EstadoS = Cadena_Estado(todos(NumPaquete).Links(NumEnlace).Item("estado"), todos(NumPaquete).Links(NumEnlace).Item("p1"), todos(NumPaquete).Links(NumEnlace).Item("p2"))
         End Get
     End Property
-    ReadOnly Property EstadoS(ByVal IdEnlace As Integer) As ClaseC
+    ReadOnly Property EstadoS(ByVal IdEnlace As Integer) As String
         Get
             Dim ubicacion() As Integer = VerPorId(IdEnlace)
-            If ubicacion Is Nothing Then Return Nothing
+            If ubicacion(0) = -1 Then Return Nothing
             EstadoS = Cadena_Estado(todos(ubicacion(0)).Links(ubicacion(1)).Item("estado"), _
                 todos(ubicacion(0)).Links(ubicacion(1)).Item("p1"), _
                 todos(ubicacion(0)).Links(ubicacion(1)).Item("p2"))
@@ -451,9 +451,9 @@ Public Class CLista
                    Optional ByVal passdes As String = "", _
                    Optional ByVal fecha As Date = Nothing)
 
-        ' -1 means stamp with the current local time in ticks. Moves and VerPorTC identify
-        ' packages by this value.
-        If TickCount = -1 Then TickCount = My.Computer.Clock.LocalTime.Ticks
+        ' -1 means stamp with the current local time in ticks, one higher while another package
+        ' holds it. Moves and VerPorTC identify packages by this value.
+        If TickCount = -1 Then TickCount = My.Computer.Clock.LocalTime.Ticks : While VerPorTC(TickCount) > -1 : TickCount += 1 : End While
         Dim NuevoP As New DatosPaquete With {.Nombre = Nombre, .Destino = Destino, .Comentario = Comentario, .TickCount = TickCount, .Expandido = expandido, .Extraer = extraer, .PassEx = passex, .PassDes = passdes, .Fecha = fecha}
         todos.Add(NuevoP)
         If Not NoEvento Then RaiseEvent CountChange()
@@ -461,7 +461,7 @@ Public Class CLista
 
 
     Sub InsertPaquete(ByVal index As Integer, ByVal Nombre As String, ByVal Destino As String, ByVal Comentario As String, Optional ByVal TickCount As Long = -1, Optional ByVal Expandido As Boolean = True, Optional ByVal extraer As Boolean = False, Optional ByVal passex As String = "", Optional ByVal passdes As String = "", Optional ByVal fecha As Date = Nothing)
-        If TickCount = -1 Then TickCount = My.Computer.Clock.LocalTime.Ticks
+        If TickCount = -1 Then TickCount = My.Computer.Clock.LocalTime.Ticks : While VerPorTC(TickCount) > -1 : TickCount += 1 : End While
         Dim NuevoP As New DatosPaquete With {.Nombre = Nombre, .Destino = Destino, .Comentario = Comentario, .TickCount = TickCount, .Expandido = Expandido, .Extraer = extraer, .PassEx = passex, .PassDes = passdes, .Fecha = fecha}
         todos.Insert(index, NuevoP)
         RaiseEvent CountChange()
@@ -623,7 +623,7 @@ Public Class CLista
 
     Sub RemoveEnlace(ByVal IdEnlace As Integer)
         Dim ubicacion() As Integer = VerPorId(IdEnlace)
-        If ubicacion Is Nothing Then Exit Sub
+        If ubicacion(0) = -1 Then Exit Sub
 
         Dim orden As Integer
         If Not _vistacarpetas Then orden = Integer.Parse(todos(ubicacion(0)).Links(ubicacion(1)).Item("orden"))
@@ -1236,6 +1236,8 @@ Public Class CLista
                 End If
             Next
             Dim tempbusq As New List(Of Integer)
+            ' Appended links keep their row order only when taken in that order.
+            If Not Principio Then temp.Reverse() : tempor.Reverse()
             If paq.Count > 0 Then
                 If Principio Then
                     todos.InsertRange(0, paq)
@@ -1290,7 +1292,9 @@ Public Class CLista
                             ' 1, 3 at rows 2 to 4.
                             If ordenvariar < actual AndAlso ordenvariar > i - 1 Then todos(j).Links(k).Item("orden") = (ordenvariar + 1).ToString
                         Else
-                            If ordenvariar > actual Then todos(j).Links(k).Item("orden") = (ordenvariar - 1).ToString
+                            ' The link itself is lowered too, so the highest orden left is the
+                            ' last row without it.
+                            If ordenvariar >= actual Then todos(j).Links(k).Item("orden") = (ordenvariar - 1).ToString
                         End If
                     Next
                 Next
@@ -1327,7 +1331,7 @@ Public Class CLista
                     If numpaq = 0 AndAlso Subir Then Continue For
                     If numpaq = todos.Count - 1 AndAlso Not Subir Then Continue For
                     paq.Insert(0, todos(numpaq))
-                    nueva_pos.Add(numpaq + modif)
+                    nueva_pos.Insert(0, numpaq + modif)
                     todos.RemoveAt(numpaq)
                 Else
                     Dim ubicacion() As Integer = NumPaqEnl(Lista(i))
@@ -1923,7 +1927,7 @@ Public Class CLista
         Dim temporal As Long = 0
         For i = 0 To todos(numcarpeta).Links.Count - 1
             If todos(numcarpeta).Links(i).Item("estado") = "41" Then _
-                temporal += CLng(todos(numcarpeta).Links(i).Item("tamaño"))
+                temporal += Val(todos(numcarpeta).Links(i).Item("tamaño"))
         Next
         Return temporal
     End Function

@@ -51,9 +51,9 @@ Public Class Estadisticas
         If totefi > 0 Then
             vel = ((estavelrapid(i) + estavelmega(i) + estavelmedia(i)) / totefi)
         End If
-        t1l.Text = String.Format(DameCadena("Estadisticas_EnlacesDes"), CStr(estaemega(i) + estaerapid(i)))
+        t1l.Text = String.Format(DameCadena("Estadisticas_EnlacesDes"), CStr(estaemega(i) + estaerapid(i) + estaemedia(i)))
         t2l.Text = String.Format(DameCadena("Estadisticas_MBDes"), formato_tamaño(estambmega(i) + estambrapid(i) + estambmedia(i), False))
-        t3l.Text = String.Format(DameCadena("Estadisticas_EnlacesError"), CStr(estaerrmega(i) + estaerrrapid(i)))
+        t3l.Text = String.Format(DameCadena("Estadisticas_EnlacesError"), CStr(estaerrmega(i) + estaerrrapid(i) + estaerrmedia(i)))
         t4l.Text = String.Format(DameCadena("Estadisticas_VelMedia"), CStr(vel))
         ' Index 0 adds slot 2, the running session time kept by actualizar_tiempo.
         If i = 0 Then

@@ -58,8 +58,8 @@ Public Class LExtraer
     Public Function EliminarPartes(ByVal Nombre As String) As List(Of String)
         Dim LE As New List(Of String)
         ' Strips the part suffix to get the base name, e.g. "C:\d\peli.part02.rar" gives
-        ' "C:\d\peli".
-        Nombre = DGeneral.ExpR("(.*)\.part[0-9]*\.rar", Nombre, "$1")
+        ' "C:\d\peli". A name without it is kept whole, so only that entry matches.
+        If DGeneral.ExpR("(.*)\.part[0-9]*\.rar", Nombre, "$1") <> "" Then Nombre = DGeneral.ExpR("(.*)\.part[0-9]*\.rar", Nombre, "$1")
         ' Walks backwards so RemoveAt does not shift entries still to be visited.
         For i As Integer = ListaExt.Count - 1 To 0 Step -1
             Dim resp As String = ListaExt(i).Archivo.Replace(Nombre, "")
@@ -112,8 +112,8 @@ Public Class LExtraer
         ' A name without a part suffix needs no volume check.
         If DGeneral.ExpR("[.]*\.part[0-9]*\.rar", Datos.Archivo, "$0") = "" Then Return True
         Dim prim As String = ""
-        ' Backslashes are doubled so the path can be used inside a pattern.
-        Dim arch As String = DGeneral.ExpR("(.*)\.part[0-9]*.rar", Datos.Archivo, "$1").Replace("\", "\\")
+        ' The path is escaped so it can be used inside a pattern.
+        Dim arch As String = Regex.Escape(DGeneral.ExpR("(.*)\.part[0-9]*.rar", Datos.Archivo, "$1"))
         If DGeneral.ExpR("(.*)\.part[0]*1.rar", Datos.Archivo, "$0") = "" Then
             ' For "x.part3.rar", this finds a listed "x.part1.rar" or "x.part001.rar".
             prim = DGeneral.ExpR(arch & "\.part[0]*1.rar", TotalArchivos, "$0")

@@ -816,7 +816,7 @@ Module Modulo
             ' Keys are the account type followed by U, C or M. The maximum is kept as text, and
             ' readers such as MaxMegaupload parse it with a fallback of 1.
             OpcDescarga.VCuentas.Usuario(RDHost.GuardaCuentas.Tipos(i)) = Ini.LeeIni("Opciones", RDHost.GuardaCuentas.Tipos(i) & "U", "").ToString
-            OpcDescarga.VCuentas.Contraseña(RDHost.GuardaCuentas.Tipos(i)) = Ini.LeeIni("Opciones", RDHost.GuardaCuentas.Tipos(i) & "C", "").ToString
+            OpcDescarga.VCuentas.Contraseña(RDHost.GuardaCuentas.Tipos(i)) = RDHost.DGeneral.DesEncripta(Ini.LeeIni("Opciones", RDHost.GuardaCuentas.Tipos(i) & "C", "").ToString)
             OpcDescarga.VCuentas.MaxParalelas(RDHost.GuardaCuentas.Tipos(i)) = Ini.LeeIni("Opciones", RDHost.GuardaCuentas.Tipos(i) & "M", "").ToString
         Next
 
@@ -1377,7 +1377,7 @@ Module Modulo
         For i = 0 To RDHost.GuardaCuentas.Tipos.Length - 1
             ' Written under the same type plus U, C or M keys that cargar_opciones reads.
             Ini.GrabaIni("Opciones", RDHost.GuardaCuentas.Tipos(i) & "U", OpcDescarga.VCuentas.Usuario(RDHost.GuardaCuentas.Tipos(i)))
-            Ini.GrabaIni("Opciones", RDHost.GuardaCuentas.Tipos(i) & "C", OpcDescarga.VCuentas.Contraseña(RDHost.GuardaCuentas.Tipos(i)))
+            Ini.GrabaIni("Opciones", RDHost.GuardaCuentas.Tipos(i) & "C", RDHost.DGeneral.Encripta(OpcDescarga.VCuentas.Contraseña(RDHost.GuardaCuentas.Tipos(i))))
             Ini.GrabaIni("Opciones", RDHost.GuardaCuentas.Tipos(i) & "M", OpcDescarga.VCuentas.MaxParalelas(RDHost.GuardaCuentas.Tipos(i)))
         Next
 
@@ -1416,15 +1416,16 @@ Module Modulo
         Ini.GrabaIni("Estadisticas0", "EstaTiempo", (estatiempo(0) + segtrans))
 
         'Historicas
-        Ini.GrabaIni("Estadisticas1", "EstaERapid", estaerapid(2).ToString)
-        Ini.GrabaIni("Estadisticas1", "EstaErrRapid", estaerrrapid(2).ToString)
-        Ini.GrabaIni("Estadisticas1", "EstaMbRapid", estambrapid(2).ToString)
-        Ini.GrabaIni("Estadisticas1", "EstaVelRapid", estavelrapid(2).ToString)
+        ' The loaded totals plus this session's, as for today's time above.
+        Ini.GrabaIni("Estadisticas1", "EstaERapid", (estaerapid(1) + estaerapid(2)).ToString)
+        Ini.GrabaIni("Estadisticas1", "EstaErrRapid", (estaerrrapid(1) + estaerrrapid(2)).ToString)
+        Ini.GrabaIni("Estadisticas1", "EstaMbRapid", (estambrapid(1) + estambrapid(2)).ToString)
+        Ini.GrabaIni("Estadisticas1", "EstaVelRapid", (estavelrapid(1) + estavelrapid(2)).ToString)
 
-        Ini.GrabaIni("Estadisticas1", "EstaEMega", estaemega(2).ToString)
-        Ini.GrabaIni("Estadisticas1", "EstaErrMega", estaerrmega(2).ToString)
-        Ini.GrabaIni("Estadisticas1", "EstaMbMega", estambmega(2).ToString)
-        Ini.GrabaIni("Estadisticas1", "EstaVelMega", estavelmega(2).ToString)
+        Ini.GrabaIni("Estadisticas1", "EstaEMega", (estaemega(1) + estaemega(2)).ToString)
+        Ini.GrabaIni("Estadisticas1", "EstaErrMega", (estaerrmega(1) + estaerrmega(2)).ToString)
+        Ini.GrabaIni("Estadisticas1", "EstaMbMega", (estambmega(1) + estambmega(2)).ToString)
+        Ini.GrabaIni("Estadisticas1", "EstaVelMega", (estavelmega(1) + estavelmega(2)).ToString)
 
         Ini.GrabaIni("Estadisticas1", "EstaEMedia", estaemedia(1).ToString)
         Ini.GrabaIni("Estadisticas1", "EstaErrMedia", estaerrmedia(1).ToString)
@@ -1432,7 +1433,7 @@ Module Modulo
         Ini.GrabaIni("Estadisticas1", "EstaVelMedia", estavelmedia(1).ToString)
         'Hay que tener en cuenta que en el 2, no hay descargas de medialink
         estatiempo(2) = segtrans
-        Ini.GrabaIni("Estadisticas1", "EstaTiempo", estatiempo(2).ToString)
+        Ini.GrabaIni("Estadisticas1", "EstaTiempo", (estatiempo(1) + estatiempo(2)).ToString)
     End Sub
 
     ''' <summary>

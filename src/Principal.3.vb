@@ -57,10 +57,10 @@ Partial Public Class Principal
         Else
 
             ' Pausing stops every download except the one with this id and remembers the stopped
-            ' ids so a later resume can restart them.
+            ' ids so a later resume can restart them. Downloads already paused are left as they are.
             If pausar Then
                 For X As Integer = 0 To drmm.Count - 1
-                    If drmm(X).id <> id Then
+                    If drmm(X).id <> id AndAlso Not drmm(X).pausado Then
                         drmm(X).PausarDescarga()
                         ListaDescarActivas.Add(drmm(X).id)
                     End If

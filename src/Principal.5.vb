@@ -119,10 +119,10 @@ Partial Public Class Principal
         actualizar_ExtraerLV(-1)
 
         OFD1.Filter = DameCadena("Principal_ArchivoListaDesc") + " v1 o v2 (*.rdw, *.rd2)|*.rdw;*.rd2"
-        OFD1.InitialDirectory = Application.ExecutablePath
+        OFD1.InitialDirectory = Application.StartupPath
         OFD1.FileName = ""
         SFD1.Filter = DameCadena("Principal_ArchivoListaDesc") + " v2 (*.rd2)|*.rd2"
-        SFD1.InitialDirectory = Application.ExecutablePath
+        SFD1.InitialDirectory = Application.StartupPath
         SFD1.FileName = DameCadena("P_Lista")
         SFD1.AddExtension = True
 
@@ -139,7 +139,7 @@ Partial Public Class Principal
             Dim arg As String = Environment.GetCommandLineArgs(1)
             If arg.ToLower.EndsWith(".rd2") Or arg.ToLower.EndsWith(".rd") Then
                 importar(arg)
-            ElseIf arg.StartsWith("/l") Then
+            ElseIf arg.StartsWith("/l") AndAlso arg.Contains("=") Then
                 ' Only the text between the first and second "=" is taken as the file path.
                 flashgot_cargar(arg.Split("=")(1))
             ElseIf arg.ToLower.EndsWith(".dlc") Then

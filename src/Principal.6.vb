@@ -369,11 +369,11 @@ Partial Public Class Principal
          ' MultiSelect is off, so item 0 is the only selection. With none selected the exception
          ' is swallowed.
          Dim Item1 As ListViewItem = ExtraerLV.SelectedItems(0)
-         ' InputBox returns "" when cancelled, so cancelling sets PassEx to empty.
+         ' InputBox returns "" when cancelled, so an empty answer keeps PassEx.
          Dim NuevaPass As String = InputBox(DameCadena("CambiarContraseña"), , Item1.SubItems(2).Text)
          ' The row index is used as an index into ListExt.AMostrar, so rows must stay in AMostrar
          ' order.
-         ListExt.AMostrar(Item1.Index).PassEx = NuevaPass
+         If NuevaPass <> "" Then ListExt.AMostrar(Item1.Index).PassEx = NuevaPass
          actualizar_ExtraerLV(-1)
       Catch ex As Exception
       End Try

@@ -596,7 +596,8 @@ Partial Public Class Principal
 
     Private Sub ExtraerSB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExtraerSB.Click
 
-        ListExt.Parar = True
+        ' A running extraction goes on to the next archive.
+        If Not ExtBW.IsBusy Then ListExt.Parar = True
         ListExt.ReintentarConError = True
         If ExtBW.IsBusy = False AndAlso ListExt.AMostrar.Count > 0 Then ExtBW.RunWorkerAsync()
     End Sub

@@ -94,11 +94,13 @@ Partial Public Class Principal
                     ' TiemEspReconec is in seconds, and TickCount is in milliseconds. For example,
                     ' 30 waits until 30000 ms have passed.
                     While My.Computer.Clock.TickCount < tick1 + OpcDescarga.TiemEspReconec * 1000
+                        Application.DoEvents()
                         Threading.Thread.Sleep(300)
                     End While
                 End If
             Catch ex As Exception
             End Try
+            pro.Dispose()
             ' This runs even when the wait throws, because the Catch above swallows it. Downloads
             ' are always resumed after starting the reconnector.
             OpcDescarga.ReconActivo = False

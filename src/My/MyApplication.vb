@@ -13,7 +13,7 @@ Namespace My
                 ' Case-sensitive match, unlike the lowercased .dlc test below.
                 If par.EndsWith(".rd2") Or par.EndsWith(".rd") Then
                     My.Forms.Principal.importar(par)
-                ElseIf par.StartsWith("/l") Then
+                ElseIf par.StartsWith("/l") AndAlso par.Contains("=") Then
                     My.Forms.Principal.flashgot_cargar(par.Split("="c)(1))
                 ElseIf par.ToLower.EndsWith(".dlc") Then
                     My.Forms.Principal.cargar_dlc(par)

@@ -24,19 +24,27 @@ Public Class ArranqueTests
         Assert.True(p.ListaVEnlaces.Columns.Count > 0)
         Assert.Equal(0, LEnlaces.CountAllEnlaces)
         OpcDescarga.LimiteVelocidad = 77
+        Dim tipo As String = RDHost.GuardaCuentas.Tipos(1)
+        OpcDescarga.VCuentas.Contraseña(tipo) = "clave"
         p.SalirSB.PerformClick()
         Esperar(200)
         For Each f As String In {"config.dat", "enlaces.dat", "historial.dat"}
             Assert.True(IO.File.Exists(IO.Path.Combine(Application.StartupPath, f)), f)
         Next
 
+        ' La contraseña de la cuenta no queda a la vista, como la del proxy.
+        Assert.NotEqual("clave", ini.LeeIni("Opciones", tipo & "C", ""))
+
         OpcDescarga.LimiteVelocidad = 0
+        OpcDescarga.VCuentas.Contraseña(tipo) = ""
         p = RDesc.My.MyProject.Forms.Principal
         p.Show()
         Esperar(500)
         Assert.Equal(antes + 1, Contestados)
         Assert.Equal(77, OpcDescarga.LimiteVelocidad)
+        Assert.Equal("clave", OpcDescarga.VCuentas.Contraseña(tipo))
         OpcDescarga.LimiteVelocidad = 0
+        OpcDescarga.VCuentas.Contraseña(tipo) = ""
         p.Close()
     End Sub
 

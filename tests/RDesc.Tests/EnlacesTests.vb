@@ -142,7 +142,7 @@ Public Class EnlacesTests
                                            a.PathCOB.Text = IO.Path.Combine(carpeta, "archivo", "sub")
                                            Contestar(Sub(m) textos.Add(Texto(m)), DialogResult.OK)
                                            a.AceptarBT.PerformClick()
-                                           abierto = a.Visible
+                                           abierto = a.Visible AndAlso a.DialogResult = DialogResult.None
                                        End Sub)
         p.AñadirSB.PerformClick()
         Assert.Equal({"No se ha encontrado ningún enlace válido.", "No se ha podido crear la carpeta de destino. Revise la ruta indicada."}, textos)
@@ -496,12 +496,27 @@ Public Class EnlacesTests
         Seleccionar(p.ListaVEnlaces, 4)
         p.SubirSB.PerformClick()
         Assert.Equal({"2", "0", "4", "3", "1"}, Filas("enlace").Select(Function(e) e.Substring(18)))
+        Seleccionar(p.ListaVEnlaces, 4)
+        p.FinalSB.PerformClick()
+        Seleccionar(p.ListaVEnlaces, 0)
+        p.FinalSB.PerformClick()
+        Assert.Equal({"0", "4", "3", "1", "2"}, Filas("enlace").Select(Function(e) e.Substring(18)))
 
         Vista(True)
         LEnlaces.AddPaquete("q", carpeta & "\")
         Seleccionar(p.ListaVEnlaces, 6)
         p.PrincipioSB.PerformClick()
         Assert.Equal({"q", "p"}, {LEnlaces.Nombre(0), LEnlaces.Nombre(1)})
+        ' Varios enlaces al final guardan su orden; varios paquetes bajan un puesto cada uno.
+        Dim antes As String() = Filas("enlace")
+        Seleccionar(p.ListaVEnlaces, 2, 3)
+        p.FinalSB.PerformClick()
+        Assert.Equal({antes(0), antes(1), antes(4), antes(5), antes(6), antes(2), antes(3)}, Filas("enlace"))
+        LEnlaces.AddPaquete("r", carpeta & "\")
+        LEnlaces.AddPaquete("s", carpeta & "\")
+        Seleccionar(p.ListaVEnlaces, 0, 7)
+        p.BajarSB.PerformClick()
+        Assert.Equal({"p", "q", "s", "r"}, Enumerable.Range(0, 4).Select(Function(i) LEnlaces.Nombre(i)))
     End Sub
 
     <Fact>
@@ -606,11 +621,14 @@ Public Class EnlacesTests
         LHistorial.AddPaquete("hecho", carpeta & "\", "c", False, 500)
         LHistorial.AddEnlace(0, Enlace("http://hotfile.com/dl/23/a.rar", 41))
         LHistorial.AddEnlace(0, Enlace("http://hotfile.com/dl/24/b.rar", 41))
+        LHistorial("tamaño", 0, 1) = ""
         LHistorial.AddPaquete("repetido", carpeta & "\", "", False, 600)
         LHistorial.AddEnlace(1, Enlace("http://hotfile.com/dl/25/c.rar", 43))
         LEnlaces.AddPaquete("cola", carpeta & "\")
         LEnlaces.AddEnlace(0, Enlace("http://netload.in/d.rar"))
         p.TabControl1.SelectedIndex = 1
+        ' La fila del paquete suma los tamaños; uno vacío cuenta como 0.
+        Assert.Equal("hecho", p.ListaVHistorial.Items(0).Text)
         Seleccionar(p.ListaVHistorial, 0)
         p.AñadirLTSM2.PerformClick()
         Seleccionar(p.ListaVHistorial, 1)

@@ -245,6 +245,8 @@ Public Class EventosTests
     <Fact>
     Sub LasEstadisticasSeAbrenMaquetadas()
         Dim p As Principal = Ventana()
+        ' Los tres grupos cuentan en los enlaces; el historico guardado suma esta sesion.
+        estaerapid(2) = 2 : estaemega(2) = 0 : estaemedia(2) = 1 : estaerapid(1) = 5 : estatiempo(1) = 1000
         Dim opciones As Integer = 0, indice As Integer = -1, texto As String = "", dentro As Boolean = False
         Responder(DialogResult.OK, Sub(f)
                                        Dim e As Estadisticas = CType(f, Estadisticas)
@@ -257,8 +259,13 @@ Public Class EventosTests
         p.EstadisSB.PerformClick()
         Assert.Equal(3, opciones)
         Assert.Equal(2, indice)
-        Assert.StartsWith("Enlaces descargados: ", texto)
+        Assert.Equal("Enlaces descargados: 3", texto)
         Assert.True(dentro)
+        guardar_estadisticas()
+        Dim ini As New CIniClass(Config)
+        Assert.Equal("7", ini.LeeIni("Estadisticas1", "EstaERapid", ""))
+        Assert.True(CInt(ini.LeeIni("Estadisticas1", "EstaTiempo", "")) >= 1000)
+        estaerapid(2) = 0 : estaemedia(2) = 0 : estaerapid(1) = 0 : estatiempo(1) = 0
     End Sub
 
     ''' <summary>Con la ventana oculta en la bandeja el cuadro de informacion sigue a su marca.</summary>

@@ -10,8 +10,8 @@ Public Class ExtraerTests
     Private Const ClaveRar As String = "UmFyIRoHAM+QcwAADQAAAAAAAABjbHQEhDMAIAAAABIAAAACMUHB6kp7jl0dMAsAIAAAAHNlY3JldG8udHh0lhgkm7SfiDVEmeNIjXk/YwAFrOUN/Yp2fvpHjmWl5WNPOzZDQ69038Q9ewBABwA="
 
     Private ReadOnly p As Principal = Ventana()
-    ''' <summary>Carpeta de descarga del test, con "\" al final como la guarda el programa.</summary>
-    Private ReadOnly dir As String = IO.Path.Combine(IO.Path.GetTempPath, "rdesc-ext-" & Guid.NewGuid.ToString("N")) & "\"
+    ''' <summary>Carpeta de descarga del test, con "\" al final como la guarda el programa; con paréntesis.</summary>
+    Private ReadOnly dir As String = IO.Path.Combine(IO.Path.GetTempPath, "rdesc-ext (" & Guid.NewGuid.ToString("N") & ")") & "\"
 
     Sub New()
         ' Como en el hilo de la ventana del programa: ExtBW informa y termina en este hilo (xunit
@@ -105,13 +105,15 @@ Public Class ExtraerTests
         Dim otro As Integer = Paquete()
         Assert.False(Descargado(otro, "juego.part1.rar"))
         Assert.False(Descargado(otro, "juego.part2.rar"))
+        ' Un .rar suelto cuyo nombre lleva "part".
         Rar("uno")
+        IO.File.Move(dir & "uno.rar", dir & "contrapart.rar")
         Dim np As Integer = Paquete()
-        Assert.True(Descargado(np, "uno.rar"))
+        Assert.True(Descargado(np, "contrapart.rar"))
         APermanente = True
         p.IniciarExtraer(np)
         Assert.True(Hasta(Function() Existe("uno.bin") AndAlso Not p.ExtBW.IsBusy), "tiempo agotado")
-        Assert.False(Existe("uno.rar"))
+        Assert.False(Existe("contrapart.rar"))
         Assert.True(Existe("juego.part1.rar") AndAlso Existe("juego.part2.rar"))
         Assert.Equal({dir & "juego.part1.rar", dir & "juego.part2.rar"}, ListExt(LEnlaces.TickCount(otro)))
         IO.File.Move(dir & "juego.part3.tmp", dir & "juego.part3.rar")
@@ -232,6 +234,10 @@ Public Class ExtraerTests
         Assert.Equal("mala", p.ExtraerLV.Items(0).SubItems(2).Text)
         p.ExtraerLV.Items(0).Selected = True
         Responder(DialogResult.OK, Sub(f) f.Controls.OfType(Of TextBox).First.Text = "clave")
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p.ExtraerLV, {EventArgs.Empty})
+        Assert.Equal("clave", ListExt.AMostrar(0).PassEx)
+        p.ExtraerLV.Items(0).Selected = True
+        Responder(DialogResult.Cancel)
         GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p.ExtraerLV, {EventArgs.Empty})
         Assert.Equal("clave", ListExt.AMostrar(0).PassEx)
         p.ExtraerSB.PerformClick()
