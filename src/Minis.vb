@@ -59,7 +59,8 @@ Public Class LExtraer
         Dim LE As New List(Of String)
         ' Strips the part suffix to get the base name, e.g. "C:\d\peli.part02.rar" gives
         ' "C:\d\peli". A name without it is kept whole, so only that entry matches.
-        If DGeneral.ExpR("(.*)\.part[0-9]*\.rar", Nombre, "$1") <> "" Then Nombre = DGeneral.ExpR("(.*)\.part[0-9]*\.rar", Nombre, "$1")
+        Dim nom As String = DGeneral.ExpR("(.*)\.part[0-9]*\.rar", Nombre, "$1")
+        If nom <> "" Then Nombre = nom
         ' Walks backwards so RemoveAt does not shift entries still to be visited.
         For i As Integer = ListaExt.Count - 1 To 0 Step -1
             Dim resp As String = ListaExt(i).Archivo.Replace(Nombre, "")

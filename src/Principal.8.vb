@@ -71,7 +71,6 @@ Partial Public Class Principal
             OpcDescarga.ReconActivo = True
             Me.PausarIniciar(0, True)
             Dim pro = New Process
-            Dim ind = OpcDescarga.Reconector.LastIndexOf("\")
             ' The program runs in its own folder: "C:\tools\recon.exe" in "C:\tools".
             pro.StartInfo.WorkingDirectory = IO.Path.GetDirectoryName(OpcDescarga.Reconector)
             pro.StartInfo.FileName = OpcDescarga.Reconector
