@@ -700,8 +700,7 @@ Public Class CLista
     End Function
 
     Function EnlacesPorEstado(ByVal estado As ClaseC) As List(Of Integer)
-        Dim temp() As ClaseC = {estado}
-        Return EnlacesPorEstado(temp)
+        Return EnlacesPorEstado({estado})
     End Function
 
     Function EnlacesPorEstado(ByVal estados() As ClaseC) As List(Of Integer)
@@ -726,8 +725,7 @@ Public Class CLista
     End Function
 
     Function EnlacesNOPorEstado(ByVal estado As ClaseC) As List(Of Integer)
-        Dim temp() As ClaseC = {estado}
-        Return EnlacesNOPorEstado(temp)
+        Return EnlacesNOPorEstado({estado})
     End Function
 
     Function EnlacesNOPorEstado(ByVal estados() As ClaseC) As List(Of Integer)
@@ -821,8 +819,7 @@ Public Class CLista
         For i = 0 To todos.Count - 1
             For j = 0 To todos(i).links.Count - 1
                 If (todos(i).links(j).Item("enlace") = enlace) Then
-                    Dim temp As String = todos(i).links(j).Item("id")
-                    Integer.TryParse(temp, id)
+                    Integer.TryParse(todos(i).links(j).Item("id"), id)
                     Return True
                 End If
             Next
@@ -834,10 +831,9 @@ Public Class CLista
     Function ExisteArchivoNoIgnorado(ByVal Archivo As String, Optional ByRef id As Integer = -1) As Boolean
         For i = 0 To todos.Count - 1
             For j = 0 To todos(i).links.Count - 1
-                ' Links whose estado is 43 are left out of the match.
-                If (todos(i).links(j).Item("archivo") = Archivo AndAlso todos(i).links(j).Item("estado") <> 43) Then
-                    Dim temp As String = todos(i).links(j).Item("id")
-                    Integer.TryParse(temp, id)
+                ' Links whose estado is Ignorado are left out of the match.
+                If (todos(i).links(j).Item("archivo") = Archivo AndAlso todos(i).links(j).Item("estado") <> ClaseC.Ignorado) Then
+                    Integer.TryParse(todos(i).links(j).Item("id"), id)
                     Return True
                 End If
             Next
@@ -903,7 +899,7 @@ Public Class CLista
                 sw.WriteLine("<E>")
                 sw.WriteLine("<En=""" & todos(i).Links(j).Item("enlace") & """/>")
                 If ConDestino Then
-                    Dim tempcountagis As String = ClaseC.inesperado_generico
+                    Dim tempestado As String = ClaseC.inesperado_generico
                     Dim tempp1 As String = ""
                     Dim tempp2 As String = ""
                     Dim asoc As Integer
@@ -911,11 +907,11 @@ Public Class CLista
                     ' parameters. Any numeric state up to 40 is saved as inesperado_generico with
                     ' empty p1 and p2.
                     If Not Integer.TryParse(todos(i).Links(j).Item("estado"), asoc) OrElse asoc > 40 Then
-                        tempcountagis = todos(i).Links(j).Item("estado")
+                        tempestado = todos(i).Links(j).Item("estado")
                         tempp1 = todos(i).Links(j).Item("p1")
                         tempp2 = todos(i).Links(j).Item("p2")
                     End If
-                    sw.WriteLine("<Es=""" & tempcountagis & """/>")
+                    sw.WriteLine("<Es=""" & tempestado & """/>")
 
                     sw.WriteLine("<A=""" & todos(i).Links(j).Item("archivo") & """/>")
                     sw.WriteLine("<P1=""" & tempp1 & """/>")
@@ -1744,12 +1740,12 @@ Public Class CLista
             Dim sr As New IO.StreamReader(archivo)
 
             Dim temp As String = sr.ReadLine
-            Dim oncharg As Boolean = False
+            Dim soloenlaces As Boolean = False
             ' A first line of "15" marks a file of links only, one per line, and these go to the
             ' Añadir dialog. Otherwise each entry is a link line, a package line and, for v2, a
             ' comment line.
             If temp = "15" Then
-                oncharg = True
+                soloenlaces = True
             Else
                 Enlaces.Add(temp)
                 Paquetes.Add(sr.ReadLine)
@@ -1761,7 +1757,7 @@ Public Class CLista
             End If
             Do
                 Enlaces.Add(sr.ReadLine)
-                If Not oncharg Then
+                If Not soloenlaces Then
                     Paquetes.Add(sr.ReadLine)
                     If v2 Then
                         Comentarios.Add(sr.ReadLine)
@@ -1772,7 +1768,7 @@ Public Class CLista
             Loop Until sr.EndOfStream = True
             sr.Close()
 
-            If oncharg Then
+            If soloenlaces Then
                 ImporEnlaces = Enlaces
                 ImportandoP = True
                 Añadir.ShowDialog()
@@ -1818,7 +1814,7 @@ Public Class CLista
         Dim Cont2 As New List(Of String)
         Dim Cont3 As New List(Of String)
         Dim Cont4 As New List(Of String)
-        Dim Paquetes As New List(Of String)
+        Dim Archivos As New List(Of String)
         Dim Comentarios As New List(Of String)
         ' Each history entry spans six lines: link, package name, size text, date, file name and
         ' comment. The fifth line is stored as the link's "archivo".
@@ -1827,7 +1823,7 @@ Public Class CLista
             Cont2.Add(sr.ReadLine)
             Cont3.Add(sr.ReadLine)
             Cont4.Add(sr.ReadLine)
-            Paquetes.Add(sr.ReadLine)
+            Archivos.Add(sr.ReadLine)
             Comentarios.Add(sr.ReadLine)
         Loop Until sr.EndOfStream = True
         sr.Close()
@@ -1838,7 +1834,7 @@ Public Class CLista
                 Cont2.RemoveAt(i)
                 Cont3.RemoveAt(i)
                 Cont4.RemoveAt(i)
-                Paquetes.RemoveAt(i)
+                Archivos.RemoveAt(i)
                 Comentarios.RemoveAt(i)
             End If
         Next
@@ -1861,7 +1857,7 @@ Public Class CLista
                 enl.Item("enlace") = Enlaces(i)
                 enl.Item("tamaño") = PasarABytesTamañoHis(Cont3(i))
                 enl.Item("fecha") = Cont4(i)
-                enl.Item("archivo") = Paquetes(i)
+                enl.Item("archivo") = Archivos(i)
                 enl.Item("estado") = ClaseC.Descargado
                 AddEnlace(np, enl, False, False)
             Next

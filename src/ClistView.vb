@@ -168,10 +168,9 @@ Public Class ClistView
     ByVal e As System.Windows.Forms.KeyPressEventArgs) _
     Handles Me.KeyPress
 
-        If CStr(e.KeyChar) = " "c Then
+        If e.KeyChar = " "c Then
 
             Dim paqsaExpandir As New List(Of Integer)
-            Dim paqsaExpandir2 As New List(Of Integer)
 
             ' Package numbers are collected first because toggling a folder changes the visible
             ' order and would invalidate the selected indices.
@@ -235,7 +234,7 @@ Public Class ClistView
         e.ItemIndex < firstItem + myCache.Count Then
             e.Item = myCache.Item(e.ItemIndex - firstItem)
         Else
-            e.Item = Lista.SiguientesItems(CInt(e.ItemIndex), 1, Me.Columns _
+            e.Item = Lista.SiguientesItems(e.ItemIndex, 1, Me.Columns _
                                            , _backcolorpar, _backcolorimpar)(0)
         End If
 

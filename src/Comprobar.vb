@@ -68,7 +68,7 @@ Public Class Comprobar
     End Sub
 
     'cambiar estado en ComprobarLA
-    Private Sub Timer2_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles CambiarTextoTM.Tick
+    Private Sub CambiarTextoTM_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles CambiarTextoTM.Tick
 
         ' After five dots the text resets to the base string. With a 300 ms interval this makes
         ' one cycle about every 1.8 s.
@@ -89,7 +89,6 @@ Public Class Comprobar
 
     Private Sub BackgroundWorker1_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
 
-        Dim z As Integer = 0
 
         For uno As Integer = 0 To lista.Count - 1
 
@@ -135,8 +134,8 @@ Public Class Comprobar
         ReDim Preserve MyNewObject(num)
         ReDim Preserve MyNewPic(num2)
 
-        MyNewObject(MyNewObject.Length - 1) = CType(New Label, Control)
-        MyNewPic(MyNewPic.Length - 1) = CType(New PictureBox, Control)
+        MyNewObject(MyNewObject.Length - 1) = New Label
+        MyNewPic(MyNewPic.Length - 1) = New PictureBox
         MyNewObject(MyNewObject.Length - 1).Name = "l" & CStr(MyNewObject.Length - 1)
         MyNewPic(MyNewPic.Length - 1).Name = "p" & CStr(MyNewPic.Length - 1)
 
@@ -152,7 +151,7 @@ Public Class Comprobar
                                                                   , MyNewPic(MyNewPic.Length - 1).Location.Y + 1)
         End If
 
-        EnlacesPN.Controls.Add(CType(MyNewObject(MyNewObject.Length - 1), Control))
+        EnlacesPN.Controls.Add(MyNewObject(MyNewObject.Length - 1))
         MyNewObject(MyNewObject.Length - 1).AutoSize = True
         With CType(MyNewPic(MyNewPic.Length - 1), PictureBox)
             .Height = 16
@@ -176,7 +175,7 @@ Public Class Comprobar
             fallos += 1
         End If
 
-        EnlacesPN.Controls.Add(CType(MyNewPic(MyNewPic.Length - 1), Control))
+        EnlacesPN.Controls.Add(MyNewPic(MyNewPic.Length - 1))
 
     End Sub
 

@@ -68,9 +68,9 @@ Public Class Estadisticas
     End Sub
 
     Private Sub ceroBTN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ceroBTN.Click
-        Dim passw As DialogResult
-        passw = MessageBox.Show(DameCadena("Estadisticas_DeseaAcero"), DameCadena("Estadisticas_ACero"), MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-        If passw = System.Windows.Forms.DialogResult.Yes Then
+        Dim respuesta As DialogResult
+        respuesta = MessageBox.Show(DameCadena("Estadisticas_DeseaAcero"), DameCadena("Estadisticas_ACero"), MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+        If respuesta = System.Windows.Forms.DialogResult.Yes Then
             For t As Integer = 0 To 2
                 estaerapid(t) = 0
                 estaerrrapid(t) = 0

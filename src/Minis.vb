@@ -282,29 +282,29 @@ Public Class LExtraer
             ' patterns does not cross lines. Save writes the platform's line end (LF under Mono).
             Dim lee As String = rr.ReadToEnd.Replace(ControlChars.Cr, "").Replace(ControlChars.Lf, "")
             rr.Close()
-            Dim LCanciones As List(Of String) = ExpRg("<P>(.*?)</P>", lee, True)
-            For i As Integer = 0 To LCanciones.Count - 1
+            Dim LArchivos As List(Of String) = ExpRg("<P>(.*?)</P>", lee, True)
+            For i As Integer = 0 To LArchivos.Count - 1
                 ' ExpRg returns a single empty string when nothing matches, so the file has no
                 ' entries.
-                If LCanciones(i) = "" Then Exit Sub
-                Dim Archivo As String = ExpRg("<A=""(.*?)""/>", LCanciones(i), False)(0)
+                If LArchivos(i) = "" Then Exit Sub
+                Dim Archivo As String = ExpRg("<A=""(.*?)""/>", LArchivos(i), False)(0)
                 ' Converts the "True" or "False" text that Save writes.
-                Dim Visible As Boolean = ExpRg("<V=""(.*?)""/>", LCanciones(i), False)(0)
+                Dim Visible As Boolean = ExpRg("<V=""(.*?)""/>", LArchivos(i), False)(0)
                 ' This pattern has no "<", so it also fits "CE=". It relies on the E line coming
                 ' before the CE line.
-                Dim Estado As String = ExpRg("E=""(.*?)""/>", LCanciones(i), False)(0)
-                Dim PassEx As String = ExpRg("<P=""(.*?)""/>", LCanciones(i), False)(0)
-                Dim TCCarpeta As String = ExpRg("<TC=""(.*?)""/>", LCanciones(i), False)(0)
-                Dim CError As Boolean = ExpRg("<CE=""(.*?)""/>", LCanciones(i), False)(0)
+                Dim Estado As String = ExpRg("E=""(.*?)""/>", LArchivos(i), False)(0)
+                Dim PassEx As String = ExpRg("<P=""(.*?)""/>", LArchivos(i), False)(0)
+                Dim TCCarpeta As String = ExpRg("<TC=""(.*?)""/>", LArchivos(i), False)(0)
+                Dim CError As Boolean = ExpRg("<CE=""(.*?)""/>", LArchivos(i), False)(0)
                 ' ErrorSesion is not saved, so it starts at its default after loading.
-                Dim Musica As ArchiRar = New ArchiRar
-                Musica.Archivo = Archivo
-                Musica.Visible = Visible
-                Musica.Estado = Estado
-                Musica.PassEx = PassEx
-                Musica.TCCarpeta = TCCarpeta
-                Musica.CError = CError
-                ListaExt.Add(Musica)
+                Dim NuevoArchi As ArchiRar = New ArchiRar
+                NuevoArchi.Archivo = Archivo
+                NuevoArchi.Visible = Visible
+                NuevoArchi.Estado = Estado
+                NuevoArchi.PassEx = PassEx
+                NuevoArchi.TCCarpeta = TCCarpeta
+                NuevoArchi.CError = CError
+                ListaExt.Add(NuevoArchi)
             Next
         End If
     End Sub

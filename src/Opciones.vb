@@ -261,7 +261,7 @@ Partial Public Class Opciones
         Next
         LimitHis = Int32.Parse(TextBox2.Text)
         ' Out-of-range values become 2000, so 0 and 5000 both store 2000.
-        If LimitHis < 1 Or LimitHis > 2000 Then LimitHis = 2000
+        If LimitHis < 1 Or LimitHis > LimiteMaximoHistorial Then LimitHis = LimiteMaximoHistorial
         OpcDescarga.EsperaMax = Int32.Parse(TextBox3.Text)
         ' The floor is 15, so 5 stores 15.
         If OpcDescarga.EsperaMax < 15 Then OpcDescarga.EsperaMax = 15

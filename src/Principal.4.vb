@@ -77,7 +77,7 @@ Partial Public Class Principal
             If (i Is Nothing) Then Exit Sub
             If (i.PararDescarga = False) Then
                 If i.NombreError <> "" And Not (i.Archivo.StartsWith("&REPETIDO&")) Then
-                    LEnlaces("estado", ID, False) = 42
+                    LEnlaces("estado", ID, False) = ClaseC.gas_error
                     LEnlaces("p1", ID, False) = i.NombreError
                     Try
                         If Sonidos(1, 1) = "True" AndAlso IO.File.Exists(Sonidos(1, 0)) Then My.Computer.Audio.Play(Sonidos(1, 0), AudioPlayMode.Background)
@@ -110,7 +110,7 @@ Partial Public Class Principal
                     ' is still needed for history and extraction.
                     Dim np As Integer = LEnlaces.VerPorId(ID)(0)
                     If Not (i.Archivo.StartsWith("&REPETIDO&")) Then
-                        LEnlaces("estado", ID, False) = 41
+                        LEnlaces("estado", ID, False) = ClaseC.Descargado
                         LEnlaces("archivo", ID, False) = i.archivo
 
                         Try
@@ -138,7 +138,7 @@ Partial Public Class Principal
                         End If
                     Else
                         If i.Archivo.StartsWith("&REPETIDO&") Then
-                            LEnlaces("estado", ID, False) = 43
+                            LEnlaces("estado", ID, False) = ClaseC.Ignorado
                             ' Splitting on "&" leaves an empty item first and the marker second.
                             ' For example, "&REPETIDO&video.rar" gives "video.rar".
                             LEnlaces("archivo", ID, False) = i.archivo.split("&")(2)
@@ -216,9 +216,9 @@ Partial Public Class Principal
                 guardar_estadisticas()
             Else
                 If i.pausado Then
-                    LEnlaces("estado", ID, False) = 32
+                    LEnlaces("estado", ID, False) = ClaseC.Inicializando
                 Else
-                    LEnlaces("estado", ID, False) = 33
+                    LEnlaces("estado", ID, False) = ClaseC.esperando
                 End If
                 LEnlaces("descargado", ID, False) = ""
                 LEnlaces("velocidad", ID, False) = ""

@@ -221,7 +221,7 @@ Partial Public Class Principal
             If LEnlaces.ExisteEnlace(enlace) Then Continue For
             Dim d As New DatosEnlaces
             d("enlace") = enlace
-            d("estado") = 33
+            d("estado") = ClaseC.esperando
             LEnlaces.AddEnlace(paq, d)
         Next
         limpiar_paquetes_vacios(LEnlaces)

@@ -12,11 +12,11 @@ Public Class Propiedades
     Dim MNL4(0) As Label, MNTB(0) As TextBox
     Dim MNL5(0) As Label, MNTB2(0) As TextBox
 
-    Private Sub Form6_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub Propiedades_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Me.Dispose()
     End Sub
 
-    Private Sub Form6_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Propiedades_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim AlturaTot As Integer = 0
         For t As Integer = 0 To Principal.ListaVEnlaces.SelectedIndices.Count - 1
             ' Only selected entries for which EsCarpeta is true get a block of controls. Other

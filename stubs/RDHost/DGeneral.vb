@@ -1,5 +1,5 @@
 ' Stand-in for the outside RDHost assembly (class RDHost.DGeneral and its nested types), written
-' from the program's callers (see shared/ref/API.md §1, §3, §4, §6 and DECISIONS.md §3, §4).
+' from the program's callers.
 ' The download itself is a plain HTTP GET through the program's proxy setting; nothing a remote
 ' host alone decides (captchas, waiting times, premium limits) is imitated. A host whose manual
 ' captcha option is on asks for the text of its server's /captcha.png and sends it along.
@@ -154,8 +154,8 @@ Namespace RDHost
         Private Shared ReadOnly MaximoHost As New Dictionary(Of String, Integer)
         ' Límite de velocidad común a todas las descargas: momento en que puede leerse el siguiente bloque.
         Private Shared ReadOnly Cerrojo As New Object
-        Private Shared ReadOnly Repetidos As New Object
-        Private Shared ReadOnly Captchas As New Object
+        Private Shared ReadOnly CerrojoRepetidos As New Object
+        Private Shared ReadOnly CerrojoCaptchas As New Object
         Private Shared SiguienteLectura As Long
 
         Shared Sub New()
@@ -426,7 +426,7 @@ Namespace RDHost
                 Try
                     If CaptchaManual() Then
                         ' El programa contesta en Opc.Tag, que comparten todas las descargas; "" es cancelar.
-                        SyncLock Captchas
+                        SyncLock CerrojoCaptchas
                             Opc.Tag = ""
                             RaiseEvent MostrarCapManual(New Uri(link).GetLeftPart(UriPartial.Authority) & "/captcha.png")
                             captcha = CStr(Opc.Tag)
@@ -443,7 +443,7 @@ Namespace RDHost
                         Dim nom As String = Red.NombreArchivo(resp)
                         ' La respuesta llega en Opc.Ignorar, que comparten todas las descargas.
                         Dim repetido As Boolean
-                        SyncLock Repetidos
+                        SyncLock CerrojoRepetidos
                             Opc.Ignorar = False
                             RaiseEvent VerSiRepetido(nom, link)
                             repetido = Opc.Ignorar
@@ -515,8 +515,7 @@ Namespace RDHost
                 Throw New IOException(String.Format("Descarga incompleta ({0} de {1} bytes)", BytesDescargados, TamañoArchivo))
             End If
             If TamañoArchivo = 0 Then TamañoArchivo = BytesDescargados
-            Dim fin As Long = Environment.TickCount
-            Estadisticas(inicio, fin, 0, 0)
+            Estadisticas(inicio, Environment.TickCount, 0, 0)
             TiempoRestaDescarga = 0
             param(0) = "100"
         End Sub

@@ -1,6 +1,6 @@
 ' Stand-in for the outside ActuRDHost assembly (class ActuRDHost.Decompressor, an unrar-style
-' API), written from the program's callers (shared/ref/API.md §8; Minis.vb, Principal.6/7.vb).
-' The work is handed on to SharpCompress (DECISIONS.md §4).
+' API), written from the program's callers (Minis.vb and Principal).
+' The work is handed on to SharpCompress.
 
 Namespace ActuRDHost
 

@@ -1,5 +1,5 @@
 ' Stand-in for the outside RDHost assembly (the 25 host classes of RDHost), written from the
-' program's callers (shared/ref/API.md §2, DECISIONS.md §4). Each host only differs in its name
+' program's callers. Each host only differs in its name
 ' (a config key: keep it stable), the domains its links use and its default parallel maximum
 ' (0 = one download at a time); the download itself is DGeneral.Descargar.
 

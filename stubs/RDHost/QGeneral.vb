@@ -1,6 +1,6 @@
 ' Stand-in for the outside RDHost assembly (link decoders RDHost.QGeneral and RDHost.QLixin),
-' written from the program's callers (shared/ref/API.md §7). QLixin only finds the lix.in links;
-' what lix.in answers for them is not imitated (DECISIONS.md §4).
+' written from the program's callers. QLixin only finds the lix.in links;
+' what lix.in answers for them is not imitated.
 
 Namespace RDHost
 

@@ -1,6 +1,6 @@
 ' Stand-in for the outside RDHost assembly (RDHost.LimpiarEnlaces, InforHost, Qdlc, GuardaCuentas
-' and the HTTP helper they share with DGeneral), written from the program's callers
-' (shared/ref/API.md §5, §8). Every request goes through the program's proxy setting
+' and the HTTP helper they share with DGeneral), written from the program's callers.
+' Every request goes through the program's proxy setting
 ' (OpcDescarga.Proxy, ServidorP, PuertoP, NombreP, PassP).
 ' The program names no DLC decrypt service, so Qdlc posts to an address of this stand-in's own
 ' choosing, the constant Qdlc.Servicio below; the reply is handed back as it comes.

@@ -50,7 +50,7 @@ Public Class DescargasTests
         If Not p.IsDisposed Then p.Close()
     End Sub
 
-    ''' <summary>Un paquete con estos enlaces en estado 33, como lo crea Añadir (A_adir.vb:220-240); sus ids.</summary>
+    ''' <summary>Un paquete con estos enlaces en estado 33, como lo crea Añadir (Añadir.vb:220-240); sus ids.</summary>
     Private Function Meter(ByVal comentario As String, ByVal pass As String, ByVal ParamArray enlaces() As String) As List(Of Integer)
         LEnlaces.ClearUltimosId()
         LEnlaces.AddPaquete("Paquete", carpeta & "\", comentario, False, -1, True, False, pass, "", Date.MinValue)

@@ -136,8 +136,7 @@ Public Class Añadir
 
     Private Function limpiando(ByVal tb As String) As List(Of String)
         Dim lE As New RDHost.LimpiarEnlaces(ListaClasesDG)
-        Dim lista As List(Of String) = lE.Limpiar(tb, Nothing)
-        Return lista
+        Return lE.Limpiar(tb, Nothing)
     End Function
 
     Private Sub ComprobarBT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComprobarBT.Click
@@ -201,7 +200,7 @@ Public Class Añadir
         Dim posPaquete As Integer = -1
         For i As Integer = 0 To listaE.Count - 1
             Dim remove As Boolean = False
-            Dim dividido As String() = listaE(i).Split(Chr(59))
+            Dim dividido As String() = listaE(i).Split(";"c)
             Dim indice As Integer = -1
             Dim indiceH As Integer
             If LEnlaces.ExisteEnlace(dividido(0), indice) Then Enlista = True : remove = ver_si_añadir(resp, dividido(0))
@@ -233,7 +232,7 @@ Public Class Añadir
             End If
             Dim DicDat As New DatosEnlaces
             DicDat.Item("enlace") = dividido(0)
-            DicDat.Item("estado") = 33
+            DicDat.Item("estado") = ClaseC.esperando
             If dividido.Count > 1 Then DicDat.Item("archivo") = dividido(1)
             If dividido.Count > 2 Then DicDat.Item("tamaño") = dividido(2)
             LEnlaces.AddEnlace(posPaquete, DicDat, False, Not fin)
@@ -263,16 +262,16 @@ Public Class Añadir
         ' skipped without asking. Otherwise the answer is kept in resprepe: OK (1) adds this and
         ' all later duplicates without asking, Cancel (2) skips them all, and any other answer
         ' applies to this link only.
-        If Not RepetCB.Checked AndAlso Not resprepe = 1 And Not resprepe = 2 Then
+        If Not RepetCB.Checked AndAlso Not resprepe = Windows.Forms.DialogResult.OK And Not resprepe = Windows.Forms.DialogResult.Cancel Then
             EnlaceRepetido = Enrepe
             MessBox.ShowDialog()
             resprepe = MessBox.DialogResult
             If MessBox.DialogResult = Windows.Forms.DialogResult.No Or MessBox.DialogResult = Windows.Forms.DialogResult.Cancel Then MessBox.Dispose() : Return True
             MessBox.Dispose()
             Return False
-        ElseIf Not RepetCB.Checked AndAlso resprepe = 1 Then
+        ElseIf Not RepetCB.Checked AndAlso resprepe = Windows.Forms.DialogResult.OK Then
             Return False
-        ElseIf Not RepetCB.Checked AndAlso resprepe = 2 Then
+        ElseIf Not RepetCB.Checked AndAlso resprepe = Windows.Forms.DialogResult.Cancel Then
             Return True
         End If
         Return True

@@ -351,17 +351,17 @@ Public Class frmAñadir
     End Sub
 
 
-    Private Sub EnlacesTB_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles EnlacesTBX.TextChanged
+    Private Sub EnlacesTBX_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles EnlacesTBX.TextChanged
         LixinBT.Enabled = EnlacesTBX.Text.IndexOf("http://lix.in/") > -1
     End Sub
 
     ''' <summary>
     ''' Añade los enlaces seleccionados a la lista de enlaces
     ''' </summary>
-    ''' <param name="AlInicio">En el caso de que sea false el enlace
+    ''' <param name="AlFinal">En el caso de que sea false el enlace
     ''' se añade al inicio</param>
     ''' <remarks></remarks>
-    Private Sub AñadirEnlaces(ByVal AlInicio As Boolean)
+    Private Sub AñadirEnlaces(ByVal AlFinal As Boolean)
         ValoresDefecto = True
         ' Runs the lix.in step first, which shows the QuitarLixin dialog on every add.
         LixinBT_Click(LixinBT, Nothing)
@@ -412,11 +412,11 @@ Public Class frmAñadir
         ' 10 is neither 1 nor 2, so the first duplicate always asks unless RepetCB is checked.
         Dim respuesta_repe As Integer = 10  '10 es mas por defecto
 
-        Dim añadir As Boolean
+        Dim saltar As Boolean
         Dim PaqueteSel As Integer = -1
 
         For i As Integer = 0 To enlaces.Count - 1
-            añadir = False
+            saltar = False
             ' Fields are split on ";": the link comes first, then an optional file name and size.
             Datos = enlaces(i).Split(";")
 
@@ -425,7 +425,7 @@ Public Class frmAñadir
                 ' enlista is set before each prompt: True for a queue match, False for a history
                 ' match.
                 enlista = True
-                añadir = ver_si_añadir(respuesta_repe, Datos(0))
+                saltar = ver_si_añadir(respuesta_repe, Datos(0))
             End If
 
             'miro si está en el historial
@@ -434,8 +434,8 @@ Public Class frmAñadir
             ' answer. Keeping a duplicate removes its history entry.
             If LHistorial.ExisteEnlace(Datos(0), PosiHis) Then
                 enlista = False
-                añadir = ver_si_añadir(respuesta_repe, Datos(0))
-                If añadir = False Then
+                saltar = ver_si_añadir(respuesta_repe, Datos(0))
+                If saltar = False Then
                     LHistorial.RemoveEnlace(PosiHis)
                     'quito el enlace del historial en caso de que no
                     'quiera que deje el enlace de duplicado
@@ -443,8 +443,8 @@ Public Class frmAñadir
 
             End If
 
-            ' añadir True means skip, as returned by ver_si_añadir.
-            If añadir = False Then
+            ' saltar True means skip, as returned by ver_si_añadir.
+            If saltar = False Then
 
                 ' The package is resolved once, for the first link that is kept, and every later
                 ' link goes into it. No package is created when all links are skipped.
@@ -466,11 +466,11 @@ Public Class frmAñadir
                         End If
                     Next
 
-                    ' AlInicio True (AceptarBT) appends a new package at the end; False
+                    ' AlFinal True (AceptarBT) appends a new package at the end; False
                     ' (AñadirPBT) inserts it at index 0. An existing package with the same name is
                     ' reused, and the last match wins.
                     If CarpetaSel = -1 Then
-                        If AlInicio Then
+                        If AlFinal Then
                             LEnlaces.AddPaquete(CarpetasCB.Text, PathCOB.Text, ComentarioTB.Text, _
                                                 False, -1, _
                                                 True, ExtraerCB.Checked, _
@@ -491,11 +491,11 @@ Public Class frmAñadir
                 Datostmp = New DatosEnlaces()
                 Datostmp("enlace") = Datos(0)
 
-                Datostmp("estado") = 33 'Operaciones Pendientes
+                Datostmp("estado") = ClaseC.esperando 'Operaciones Pendientes
                 If Datos.Count > 1 Then Datostmp("archivo") = Datos(1)
                 If Datos.Count > 2 Then Datostmp("tamaño") = Datos(2)
 
-                LEnlaces.AddEnlace(PaqueteSel, Datostmp, False, Not AlInicio)
+                LEnlaces.AddEnlace(PaqueteSel, Datostmp, False, Not AlFinal)
 
             End If
         Next
@@ -523,7 +523,7 @@ Public Class frmAñadir
     ''' </summary>
     Private Function ver_si_añadir(ByRef resprepe As Integer, ByVal Enrepe As String)
 
-        If RepetCB.Checked = False AndAlso resprepe <> 1 And resprepe <> 2 Then
+        If RepetCB.Checked = False AndAlso resprepe <> System.Windows.Forms.DialogResult.OK And resprepe <> System.Windows.Forms.DialogResult.Cancel Then
             'pregunto si lo repite el enlace
             MessBox.Mostrar(Enrepe)
 
@@ -537,9 +537,9 @@ Public Class frmAñadir
                 MessBox.Dispose()
                 Return False
             End If
-        ElseIf RepetCB.Checked = False AndAlso resprepe = 1 Then
+        ElseIf RepetCB.Checked = False AndAlso resprepe = System.Windows.Forms.DialogResult.OK Then
             Return False
-        ElseIf RepetCB.Checked = False AndAlso resprepe = 2 Then
+        ElseIf RepetCB.Checked = False AndAlso resprepe = System.Windows.Forms.DialogResult.Cancel Then
             Return True
         ElseIf RepetCB.Checked = True Then
             Return True
@@ -571,8 +571,7 @@ Public Class frmAñadir
         ' A result starting with "<" carries the links. An empty result gets a generic error, and
         ' any other text is shown as the error itself.
         If res.StartsWith("<") Then
-            Dim ResErr As String = LimpiarEnlaces(res)
-            PonerEnlaces(ResErr)
+            PonerEnlaces(LimpiarEnlaces(res))
         Else
             If res = "" Then
                 MessageBox.Show(DameCadena("Error_DLC2"), _
@@ -588,7 +587,7 @@ Public Class frmAñadir
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dlcBT.Click
+    Private Sub dlcBT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dlcBT.Click
         OFD1.ShowDialog()
     End Sub
 
