@@ -1074,10 +1074,8 @@ Module Modulo
     ''' so "2.5" becomes 2. Text outside the Integer range ends in the Catch.
     ''' </summary>
     Private Function pasar_int(ByVal texto As String)
-        Dim num As Integer
         Try
-            num = CInt(texto)
-            Return num
+            Return CInt(texto)
         Catch ex As Exception
             Return Nothing
         End Try
@@ -1329,10 +1327,10 @@ Module Modulo
         'Guardamos la posición del cuadro de información
         If Not CuadroX = Nothing Then
             ' A position that was not numeric when loaded is left out of the file.
-            Ini.GrabaIni("Opciones", "CuadroX", CuadroX.ToString)
+            Ini.GrabaIni("Opciones", "CuadroX", CuadroX)
         End If
         If Not CuadroY = Nothing Then
-            Ini.GrabaIni("Opciones", "CuadroY", CuadroY.ToString)
+            Ini.GrabaIni("Opciones", "CuadroY", CuadroY)
         End If
 
         'Guardamos si solo se puede hacer una descarga al tiempo desde Megaupload
@@ -1468,12 +1466,10 @@ Module Modulo
             Principal.TabPage3.Text = String.Format(DameCadena("Modulo_Extraer"), ListExt.AMostrar.Count)
             '--------------------------------------------------------------------------------------------------------------------------------
             'Comprobamos que boton de iniciar descarga se pondrá disponible
-            Dim iniciar As Boolean
             Dim val As Boolean
             ' Start is enabled only when at least one link is in Pendiente state. The SB, SM and
             ' TSM items mirror the SB button.
-            iniciar = LEnlaces.EnlacesPorEstado(RDHost.DGeneral.ClaseC.Pendiente).Count > 0
-            Principal.PlaySB.Enabled = iniciar
+            Principal.PlaySB.Enabled = LEnlaces.EnlacesPorEstado(RDHost.DGeneral.ClaseC.Pendiente).Count > 0
             Principal.PlaySM.Enabled = Principal.PlaySB.Enabled
             Principal.PlayTSM.Enabled = Principal.PlaySB.Enabled
 
@@ -1960,7 +1956,7 @@ Module Modulo
     Public Function TareaPorValor(ByVal valor As String) As String
         Dim posibles() As String = dame_lista_tareas()
         For i = 0 To posibles.Length - 1
-            If posibles(i).EndsWith(valor.ToString) Then
+            If posibles(i).EndsWith(valor) Then
                 Return posibles(i).Split(",")(0)
             End If
         Next
@@ -2128,7 +2124,7 @@ Module Modulo
             aeliminiar.Reverse()
             For Each num As Integer In aeliminiar
                 Dim dgorden As Integer = dame_num_drmm(num)
-                ' Links that ended (41, 42, 43) are in the list too, but not in drmm.
+                ' Links that ended (Descargado, gas_error, Ignorado) are in the list too, but not in drmm.
                 If dgorden <> -1 AndAlso drmm.Item(dgorden).getNombre = tipo Then
                     drmm.Item(dgorden).PausarDescarga()
                     DncMx = DncMx - 1

@@ -24,11 +24,11 @@ Partial Public Class Principal
       ' Location.Y 100, list Y 0, lhs 63 and ItemSize.Height 22 give a threshold of 205. On the
       ' header, only the column toggles are shown.
       eh = pos_t >= (Me.Location.Y + ListaVHistorial.Location.Y + 20 + lhs + TabControl1.ItemSize.Height)
-      Dim descargando_alguno As Boolean = False
+      Dim ignorado_alguno As Boolean = False
       For i = 0 To (ListaVHistorial.SelectedIndices.Count - 1)
          ' Forzar is offered only if at least one selected row has estado "43".
          If LHistorial.DatosOrd("estado", ListaVHistorial.SelectedIndices(i)) = "43" Then
-            descargando_alguno = True
+            ignorado_alguno = True
             Exit For
          End If
       Next
@@ -47,7 +47,7 @@ Partial Public Class Principal
       AbrirNTSM2.Visible = eh
       CarpContTSM2.Visible = eh
       SelecTSM2.Visible = eh
-      ForzarTSM2.Visible = eh And descargando_alguno
+      ForzarTSM2.Visible = eh And ignorado_alguno
       dlcTSM2.Visible = False
       s4TSM2.Visible = False
 
@@ -197,8 +197,7 @@ Partial Public Class Principal
       ' parado is set before parar runs, so the stop flag is in place while links are stopped.
       parado = True
       Dim estados() As DGeneral.ClaseC = {DGeneral.ClaseC.Pausado, DGeneral.ClaseC.Buscando, DGeneral.ClaseC.Parado, DGeneral.ClaseC.EsperandoSlot}
-      Dim EnlPar As List(Of Integer) = LEnlaces.EnlacesNOPorEstado(estados)
-      parar(EnlPar)
+      parar(LEnlaces.EnlacesNOPorEstado(estados))
       actualizar_interface()
    End Sub
 
@@ -429,12 +428,12 @@ Partial Public Class Principal
    Private Sub añadir_a_lista(ByVal fin As Boolean, Optional ByVal forzar As Boolean = False)
       LEnlaces.UltimosId.Clear()
       'Ordenamos las descargas seleccionadas
-      Dim kepy As New List(Of String)
+      Dim claves As New List(Of String)
       For i = 0 To (ListaVHistorial.SelectedIndices.Count - 1)
          If LHistorial.EsCarpeta(ListaVHistorial.SelectedIndices(i)) Then
-            kepy.Add("C;" & LHistorial.TickCountOrd(ListaVHistorial.SelectedIndices(i)))
+            claves.Add("C;" & LHistorial.TickCountOrd(ListaVHistorial.SelectedIndices(i)))
          Else
-            kepy.Add("E;" & LHistorial.DatosOrd("id", ListaVHistorial.SelectedIndices(i)))
+            claves.Add("E;" & LHistorial.DatosOrd("id", ListaVHistorial.SelectedIndices(i)))
          End If
       Next
 
@@ -442,13 +441,13 @@ Partial Public Class Principal
       Dim plm, nplst As Integer
 
       Dim tc As Boolean
-      Dim PermR As Integer
-      For i = 0 To (kepy.Count - 1)
-         If kepy(i).Substring(0, 1) = "C" Then
-            plm = LHistorial.VerPorTC(kepy(i).Substring(2))
+      Dim idEnlace As Integer
+      For i = 0 To (claves.Count - 1)
+         If claves(i).Substring(0, 1) = "C" Then
+            plm = LHistorial.VerPorTC(claves(i).Substring(2))
             tc = True
          Else
-            plm = LHistorial.VerPorId(kepy(i).Substring(2))(0)
+            plm = LHistorial.VerPorId(claves(i).Substring(2))(0)
             tc = False
          End If
 
@@ -485,9 +484,9 @@ Partial Public Class Principal
                      a1("enlace") = LHistorial("enlace", plm, j, False)
                      a1("archivo") = LHistorial("archivo", plm, j, False)
                      a1("tamaño") = LHistorial("tamaño", plm, j, False)
-                     ' Every moved link is given estado "33", and "forzado" only when forzar is
+                     ' Every moved link is given estado esperando, and "forzado" only when forzar is
                      ' set.
-                     a1("estado") = "33"
+                     a1("estado") = ClaseC.esperando
                      If forzar Then
                         a1("forzado") = "True"
                      End If
@@ -496,19 +495,19 @@ Partial Public Class Principal
                   LHistorial.RemovePaquete(plm, False)
                Else
                   'mover el enlace
-                  PermR = CInt(kepy(i).Substring(2))
+                  idEnlace = CInt(claves(i).Substring(2))
                   Dim a1 As New DatosEnlaces
-                  a1("enlace") = LHistorial("enlace", PermR, False)
-                  a1("archivo") = LHistorial("archivo", PermR, False)
-                  a1("tamaño") = LHistorial("tamaño", PermR, False)
-                  a1("estado") = "33"
+                  a1("enlace") = LHistorial("enlace", idEnlace, False)
+                  a1("archivo") = LHistorial("archivo", idEnlace, False)
+                  a1("tamaño") = LHistorial("tamaño", idEnlace, False)
+                  a1("estado") = ClaseC.esperando
                   If forzar Then
                      a1("forzado") = "True"
                   End If
                   ' A single link goes to the top of its package, but a whole package keeps its
                   ' history order.
                   LEnlaces.InsertEnlace(0, nplst, a1)
-                  LHistorial.RemoveEnlace(PermR)
+                  LHistorial.RemoveEnlace(idEnlace)
                End If
             End If
          End If

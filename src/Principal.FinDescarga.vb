@@ -63,8 +63,9 @@ Partial Public Class Principal
         End If
     End Sub
     ''' <summary>
-    ''' Runs on the UI thread and handles one download. A failure sets state 42. A success sets 41,
-    ''' or 43 for a repeated file. A user stop sets 32 if paused, otherwise 33. It then saves, drops
+    ''' Runs on the UI thread and handles one download. A failure sets state gas_error. A success
+    ''' sets Descargado, or Ignorado for a repeated file. A user stop sets EsperaEnCola if paused,
+    ''' otherwise EnPausa. It then saves, drops
     ''' the download from drmm and decides what runs next.
     ''' </summary>
     Private Sub terminar_descarga(ByRef ID As Integer)
@@ -193,8 +194,6 @@ Partial Public Class Principal
                         estavelrapid(2) += i.VelocidadMedia
                     End If
 
-                    Dim nid As Integer = LEnlaces.VerPorId(ID)(0)
-
                     Try
                         ' A count of 1 means this link is the last one left in its package, since
                         ' it is removed just below. This starts extraction for the whole package.
@@ -216,9 +215,9 @@ Partial Public Class Principal
                 guardar_estadisticas()
             Else
                 If i.pausado Then
-                    LEnlaces("estado", ID, False) = ClaseC.Inicializando
+                    LEnlaces("estado", ID, False) = ClaseC.EsperaEnCola
                 Else
-                    LEnlaces("estado", ID, False) = ClaseC.esperando
+                    LEnlaces("estado", ID, False) = ClaseC.EnPausa
                 End If
                 LEnlaces("descargado", ID, False) = ""
                 LEnlaces("velocidad", ID, False) = ""

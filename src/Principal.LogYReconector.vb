@@ -89,7 +89,6 @@ Partial Public Class Principal
                 If OpcDescarga.TiemEspReconec > 0 Then
                     'espera
                     Dim tick1 = My.Computer.Clock.TickCount
-                    Dim tiem = OpcDescarga.TiemEspReconec
                     ' TiemEspReconec is in seconds, and TickCount is in milliseconds. For example,
                     ' 30 waits until 30000 ms have passed.
                     While My.Computer.Clock.TickCount < tick1 + OpcDescarga.TiemEspReconec * 1000
@@ -110,11 +109,11 @@ Partial Public Class Principal
     Private Sub dlcTSM2_Click(sender As System.Object, e As System.EventArgs) Handles dlcTSM2.Click
         'usar el dlc para volver a cargar el link
         Dim d = LHistorial.NumPaqEnl(Me.ListaVHistorial.SelectedIndices.Item(0))
-        Dim url = LHistorial.Destino(d(0))
+        Dim ruta = LHistorial.Destino(d(0))
         ' Ensures a separator before the saved container file name is appended.
-        If Not url.EndsWith("\") Then url = url & "\"
-        url = url & LHistorial("archivo", d(0), d(1), False)
-        cargar_dlc(url)
+        If Not ruta.EndsWith("\") Then ruta = ruta & "\"
+        ruta = ruta & LHistorial("archivo", d(0), d(1), False)
+        cargar_dlc(ruta)
     End Sub
 
 End Class

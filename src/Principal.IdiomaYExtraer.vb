@@ -11,7 +11,7 @@ Partial Public Class Principal
 
     Private Sub poner_nombres_controles()
         Dim nombre As String
-        Dim numero_host As Integer
+        Dim suma_velocidad As Integer
         For p As Integer = 0 To MenuStrip1.Items.Count - 1
             ' An empty string from DameCadena keeps the existing text. Only three menu levels are
             ' translated.
@@ -50,9 +50,9 @@ Partial Public Class Principal
         TabPage3.Text = String.Format(DameCadena("Modulo_Extraer"), ListExt.AMostrar.Count)
         ' The status bar speed is the sum of Velocidad over all drmm entries.
         For p As Integer = 0 To drmm.Count - 1
-            numero_host = numero_host + drmm(p).Velocidad
+            suma_velocidad = suma_velocidad + drmm(p).Velocidad
         Next
-        VelBS.Text = String.Format(DameCadena("Modulo_VelocidadKB"), CStr(numero_host))
+        VelBS.Text = String.Format(DameCadena("Modulo_VelocidadKB"), CStr(suma_velocidad))
 
         If OpcDescarga.LimiteVelocidad > 0 Then
             LimiteVelBS.Text = String.Format(DameCadena("Modulo_LimiteVelocidadKB"), OpcDescarga.LimiteVelocidad.ToString)
@@ -303,9 +303,6 @@ Partial Public Class Principal
         CrearMenuCuentas()
         Guardar_opciones()
 
-        Dim num_act As String = OpcDescarga.VCuentas.MaxParalelas("Megaupload Premium")
-        Dim num_ant As String = valc.MaxParalelas("Megaupload Premium")
-
         If OpcDescarga.VCuentas.MaxParalelas("Megaupload Premium") <> valc.MaxParalelas("Megaupload Premium") Then
             Dim numero As Integer
 
@@ -396,9 +393,7 @@ Partial Public Class Principal
 
 
         If LEnlaces.Extraer(num) Then
-            Dim codigo As String = LEnlaces.TickCount(num)
-
-            ListExt.VisibleCarpeta(codigo)
+            ListExt.VisibleCarpeta(LEnlaces.TickCount(num))
             actualizar_ExtraerLV(-1)
 
             ' RunWorkerAsync throws if the worker is already busy, hence the IsBusy check.
@@ -427,7 +422,7 @@ Partial Public Class Principal
 
             Dim unr As New Decompressor(archiextraer.Archivo, archiextraer.PassEx)
             AddHandler unr.OnUnpack, AddressOf unpacked
-            archiextraer.Total = unr.TotalArchiveSize.ToString
+            archiextraer.Total = unr.TotalArchiveSize
 
             archiextraer.EnUso = True
             Dim R As Boolean
@@ -498,9 +493,9 @@ Partial Public Class Principal
                 Archi.Estado = String.Format("{0}% completado", CInt((Archi.Parcial + CurrentFileSize) / (Archi.Total) * 100))
                 ExtBW.ReportProgress(0)
 
-                ' Handing the all-ones disposition back through r is how a pending cancel reaches
+                ' Handing Cancel back through r is how a pending cancel reaches
                 ' the decompressor.
-                If ExtBW.CancellationPending Then r = &HFFFFFFFF
+                If ExtBW.CancellationPending Then r = Decompressor.RarDisposition.Cancel
             End If
         Catch ex As Exception
 

@@ -252,7 +252,7 @@ Partial Public Class Principal
         ' Before a replace the list is written to its file, so a list that fails validation can
         ' be read back.
         If Confirmacion = Windows.Forms.DialogResult.No Then LEnlaces.SaveSinBak()
-        LEnlaces.Load(archivo, CBool(IIf(Confirmacion = Windows.Forms.DialogResult.Yes, True, False)))
+        LEnlaces.Load(archivo, Confirmacion = Windows.Forms.DialogResult.Yes)
         ' If validation fails, the links just added are removed again, or after No (replace) the
         ' earlier list is read back, so either way the list is as it was.
         If Validar_Lista(LEnlaces.TodosEnlaces, LEnlaces.TodosPath) = False Then
