@@ -65,8 +65,7 @@ Partial Public Class Principal
     ''' <summary>
     ''' Runs on the UI thread and handles one download. A failure sets state gas_error. A success
     ''' sets Descargado, or Ignorado for a repeated file. A user stop sets EsperaEnCola if paused,
-    ''' otherwise EnPausa. It then saves, drops
-    ''' the download from drmm and decides what runs next.
+    ''' otherwise EnPausa. It then saves, drops the download from drmm and decides what runs next.
     ''' </summary>
     Private Sub terminar_descarga(ByRef ID As Integer)
         Dim pos As Integer = 0

@@ -493,8 +493,7 @@ Partial Public Class Principal
                 Archi.Estado = String.Format("{0}% completado", CInt((Archi.Parcial + CurrentFileSize) / (Archi.Total) * 100))
                 ExtBW.ReportProgress(0)
 
-                ' Handing Cancel back through r is how a pending cancel reaches
-                ' the decompressor.
+                ' Handing Cancel back through r is how a pending cancel reaches the decompressor.
                 If ExtBW.CancellationPending Then r = Decompressor.RarDisposition.Cancel
             End If
         Catch ex As Exception
